@@ -20,40 +20,6 @@ Partial Public Class theatre_theatrebookingbegning_aspx
     Private Shared __stringResource As Object
     Private Shared __fileDependencies As Object
 
-    ''' <summary>
-    ''' These Protected WithEvents fields are filled in by the matching __BuildControl method. They
-    ''' stay Nothing until the control tree has been built.
-    ''' </summary>
-    Protected WithEvents script1 As Global.System.Web.UI.ScriptManager
-    Protected WithEvents UpdateProgress1 As Global.System.Web.UI.UpdateProgress
-    Protected WithEvents hidSelDate As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents divTitle As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents DivRightCloseButton11 As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents HidBlockDays As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents hdnAntoCoag As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents divPtNo As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents txtPatid As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents btnSearch As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Protected WithEvents divPtName As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents DivAgeGender As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents DivBed As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents btnPrevSurgery As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Protected WithEvents btnPendingRequest As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Protected WithEvents divPrevSurgery As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents DivIpNo As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents DivAddress As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents txtBookDoctor As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents DivDoctor As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents DivRoomtype As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-    Protected WithEvents hidDocode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents HidVisitKey As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents HidUniqVisitNo As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents txtTheatre As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents hidTheatreCode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents txtThTable As Global.System.Web.UI.HtmlControls.HtmlInputText
-    Protected WithEvents hidThTable As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-    Protected WithEvents hidsrcslno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
     <DebuggerNonUserCode()>
     Public Sub New()
         Me.AppRelativeVirtualPath = "~/Theatre/TheatreBookingBegning.aspx"

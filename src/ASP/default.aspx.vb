@@ -6,16 +6,6 @@ Namespace ASP
 Partial Public Class theatre_theatrebookingbegning_aspx
     Inherits Global.Theatre_BopkingBegining
 
-    Protected WithEvents rptBookingDetHead As Global.System.Web.UI.WebControls.Repeater
-
-    Protected WithEvents BtnGetFactor As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    Protected WithEvents btnSave As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    Protected WithEvents btnclose As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-    Protected WithEvents btnCopyNew As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
     ''' <summary>
     ''' Builds one repeater item for each data row. Children render in the order they are added, so
     ''' the sequence below is the order of buttons and fields in the markup; moving a call moves its

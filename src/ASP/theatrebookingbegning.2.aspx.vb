@@ -2,20 +2,6 @@ Namespace ASP
     Partial Public Class theatre_theatrebookingbegning_aspx
         Inherits Global.Theatre_BopkingBegining
 
-        Protected WithEvents btnOk As Global.System.Web.UI.HtmlControls.HtmlInputButton
-
-        Protected WithEvents rptSurgeryList As Global.System.Web.UI.WebControls.Repeater
-
-        Protected WithEvents updMessage As Global.System.Web.UI.UpdatePanel
-
-        Protected WithEvents divMajorTemplates As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-        Protected WithEvents DivDiagnosisTemp As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-        Protected WithEvents divAlert As Global.System.Web.UI.HtmlControls.HtmlGenericControl
-
-        Protected WithEvents DischargeRequest As Global.System.Web.UI.HtmlControls.HtmlForm
-
         Public Sub __DataBind__control180(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim Container As System.Web.UI.WebControls.RepeaterItem
             ' The sender is the literal whose DataBinding event fired. Its four slots, 0 to 3, are
@@ -327,9 +313,8 @@ Namespace ASP
             Me.divMajorTemplates = __ctrl
             __ctrl.ID = "divMajorTemplates"
             CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("class", "LGShadow LGBorder")
-            ' Browsers apply the last z-index declaration in the style, 102, so this panel stacks
-            ' above page content along with DivDiagnosisTemp.
-            CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "position: absolute;" & vbCrLf & "        width: 40%; display: none; z-index: 10px; overflow-y: auto;z-index: 102;")
+            ' z-index 102 stacks this panel above page content along with DivDiagnosisTemp.
+            CType(__ctrl, System.Web.UI.IAttributeAccessor).SetAttribute("style", "position: absolute;" & vbCrLf & "        width: 40%; display: none; overflow-y: auto;z-index: 102;")
             Dim parser As System.Web.UI.IParserAccessor = CType(__ctrl, System.Web.UI.IParserAccessor)
             parser.AddParsedSubObject(New System.Web.UI.LiteralControl(vbCrLf & "        <h4 style='margin-top: 8px;'>" & vbCrLf & "            Template Selection</h4>" & vbCrLf & "    "))
             Return __ctrl

@@ -9,21 +9,6 @@ Namespace ASP
 Partial Public Class theatre_theatrebookingbegning_aspx
     Inherits Global.Theatre_BopkingBegining
 
-    '''<summary>
-    '''rptBooking control.
-    '''</summary>
-    Protected WithEvents rptBooking As Global.System.Web.UI.WebControls.Repeater
-
-    '''<summary>
-    '''hdnMode control.
-    '''</summary>
-    Protected WithEvents hdnMode As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
-    '''<summary>
-    '''hidSlno control.
-    '''</summary>
-    Protected WithEvents hidSlno As Global.System.Web.UI.HtmlControls.HtmlInputHidden
-
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control145(ByVal __ctrl As Control)
         Dim literal As DataBoundLiteralControl = __BuildControl__control146()

@@ -1,0 +1,64 @@
+Imports System.Diagnostics
+Imports System.IO
+
+''' <summary>
+''' The site the page tests drive: a copy of src/ (its build, web.config, images and the database's
+''' SQL, so a fresh database) served by the project's start.sh on a port of its own.
+''' </summary>
+Public Class Site
+    Implements IDisposable
+
+    Public Const Port As Integer = 8091
+    Public Shared ReadOnly Repo As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", ".."))
+    Public Shared ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "theatre-site-" & Port)
+    Private ReadOnly _host As Process
+
+    Public Sub New()
+        If Directory.Exists(Root) Then Directory.Delete(Root, True)
+        Dim src As String = Path.Combine(Repo, "src")
+        For Each file As String In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
+            Dim relative As String = file.Substring(src.Length + 1)
+            If relative.StartsWith("obj") OrElse relative.StartsWith("App_Data") AndAlso Not relative.EndsWith(".sql") Then Continue For
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(Root, relative)))
+            System.IO.File.Copy(file, Path.Combine(Root, relative))
+        Next
+        Dim start As New ProcessStartInfo("bash", Path.Combine(Repo, "start.sh") & " " & Port & " " & Root) With {.UseShellExecute = False}
+        start.EnvironmentVariables("SKIP_BUILD") = "1"
+        _host = Process.Start(start)
+        Dim until As Date = Date.Now.AddSeconds(90)
+        Do
+            Threading.Thread.Sleep(500)
+            Try
+                Using client As New WebClient()
+                    client.DownloadString(Url(""))
+                    Exit Do
+                End Using
+            Catch ex As WebException When Date.Now < until
+            End Try
+        Loop
+    End Sub
+
+    Public Shared Function Url(ByVal query As String) As String
+        Return "http://127.0.0.1:" & Port & "/Theatre/TheatreBookingBegning.aspx" & If(query = "", "", "?" & query)
+    End Function
+
+    ''' <summary>Runs SQL against the site's database and returns the result.</summary>
+    Public Function Query(ByVal sql As String) As DataTable
+        Dim result As New DataTable
+        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Root, "App_Data", "theatre.db")),
+              adapter As New Mono.Data.Sqlite.SqliteDataAdapter(sql, connection)
+            adapter.Fill(result)
+        End Using
+        Return result
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Process.Start("kill", "-TERM " & _host.Id).WaitForExit()
+        _host.WaitForExit(10000)
+    End Sub
+End Class
+
+<CollectionDefinition("Site")>
+Public Class SiteCollection
+    Implements ICollectionFixture(Of Site)
+End Class
