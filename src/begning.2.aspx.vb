@@ -161,9 +161,9 @@ Partial Public Class Theatre_BopkingBegining
             If dtTempDt.Rows.Count > 0 Then
 
                 ' Opens the first bound row in the header form by clicking its edit image on the
-                ' client. This depends on the first rptBookingDetHead item keeping the client id
-                ' "rptBookingDetHead_imgEdit_0".
-                Me._genFn.RunScript(Me, "$('#rptBookingDetHead_imgEdit_0').trigger('click');$('#txtTheatre').focus();", True)
+                ' client. The selector finds the first rptBookingDetHead item's edit image by the
+                ' start and end of its client id ("rptBookingDetHead_" ... "_imgEdit_0").
+                Me._genFn.RunScript(Me, "$('[id^=rptBookingDetHead_][id$=_imgEdit_0]').trigger('click');$('#txtTheatre').focus();", True)
             End If
             ' The previous-surgery panel and the pending-request button only show when the page is
             ' opened with Frmpage=PendSurReq.

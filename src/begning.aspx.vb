@@ -510,7 +510,7 @@ Partial Class Theatre_BopkingBegining
                 rptBookingDetHead.DataBind()
                 ' The script clicks the edit button of the first booking row, whose client ID
                 ' comes from the repeater's generated naming.
-                _genFn.RunScript(Me, "$('#rptBooking_imgEdit_0').trigger('click');$('#txtTheatre').focus();$('#btnSave').prop('diabled',true);", True)
+                _genFn.RunScript(Me, "$('[id^=rptBooking_][id$=_imgEdit_0]').trigger('click');$('#txtTheatre').focus();$('#btnSave').prop('diabled',true);", True)
             Else
 
             End If

@@ -337,8 +337,8 @@ Partial Class Theatre_BopkingBegining
                                         detTbdEndDate = detTbdEndDate.AddDays(Val(HidBlockDays.Value))
 
                                         If Date.Today > detTbdEndDate Then
-                                            _genFn.RunScript(Me, "$('#rptBooking_imgAdd').hide();$('.clsEditSurgery,.clsAddDiag').hide();", True)
-                                            _genFn.RunScript(Me, "$('#rptBooking_txtShFrmTime,#rptBooking_txtSchedEndTime').attr('disabled','disabled');", True)
+                                            _genFn.RunScript(Me, "$('[id^=rptBooking_][id$=_imgAdd]').hide();$('.clsEditSurgery,.clsAddDiag').hide();", True)
+                                            _genFn.RunScript(Me, "$('[id^=rptBooking_][id$=_txtShFrmTime],[id^=rptBooking_][id$=_txtSchedEndTime]').attr('disabled','disabled');", True)
                                             btnSave.Disabled = True
                                         End If
 
@@ -374,7 +374,7 @@ Partial Class Theatre_BopkingBegining
                 _genFn.RunScript(Me, "ShowError('Error','Error');", True)
             End Try
             If rptBooking.Items.Count < 1 Then
-                _genFn.RunScript(Me, "$('#rptBooking_chkHeadPrimary').prop('checked',true);", True)
+                _genFn.RunScript(Me, "$('[id^=rptBooking_][id$=_chkHeadPrimary]').prop('checked',true);", True)
             End If
         Else
             _genFn.RunScript(Me, "SetHeights();", False)

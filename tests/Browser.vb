@@ -18,14 +18,14 @@ Public Class Browser
     End Function
 
     ''' <summary>
-    ''' Posts the form back. A clicked HtmlInputButton is named by its id through __EVENTTARGET; a
+    ''' Posts the form back; a value of Nothing clears that field (an unchecked box). A clicked HtmlInputButton is named by its id through __EVENTTARGET; a
     ''' Button by its name; an ImageButton by its name with ".x" and ".y".
     ''' </summary>
     Public Function Click(ByVal clicked As String, Optional ByVal values As Dictionary(Of String, String) = Nothing) As Browser
         Dim form As Dictionary(Of String, String) = Fields()
         If values IsNot Nothing Then
             For Each pair In values
-                form(pair.Key) = pair.Value
+                If pair.Value Is Nothing Then form.Remove(pair.Key) Else form(pair.Key) = pair.Value
             Next
         End If
         Dim button As Match = Regex.Match(Html, "<input [^>]*name=""" & Regex.Escape(clicked) & """[^>]*>")
@@ -73,6 +73,10 @@ Public Class Browser
     Public Function Value(ByVal id As String) As String
         Dim tag As Match = Regex.Match(Html, "<input [^>]*id=""" & Regex.Escape(id) & """[^>]*>")
         Return WebUtility.HtmlDecode(If(Attribute(tag.Value, "value"), ""))
+    End Function
+
+    Public Function Disabled(ByVal id As String) As Boolean
+        Return Regex.IsMatch(Regex.Match(Html, "<input [^>]*id=""" & Regex.Escape(id) & """[^>]*>").Value, "\sdisabled=")
     End Function
 
     ''' <summary>The text inside the element with this id.</summary>

@@ -140,7 +140,7 @@ Partial Public Class theatre_theatrebookingbegning_aspx
 
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control14() As HtmlSelect
-        Dim selectControl As New HtmlSelect()
+        Dim selectControl As New StaticHtmlSelect()
         ' TemplateControl ties the control to this page for resolving URLs and resources.
         selectControl.TemplateControl = Me
         selectControl.ID = "cmbHeadPriority"

@@ -53,10 +53,10 @@ Partial Public Class theatre_theatrebookingbegning_aspx
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                                    "))
         Dim check3 As HtmlInputCheckBox = __BuildControl__control35()
         parser.AddParsedSubObject(check3)
-        parser.AddParsedSubObject(New LiteralControl("<label" & vbCrLf & "                                                                        for=""rptBooking_ChkEmergency"">Emergency</label>" & vbCrLf & "                                                                    "))
+        parser.AddParsedSubObject(New LiteralControl("<label" & vbCrLf & "                                                                        for=""rptBooking_ctl00_ChkEmergency"">Emergency</label>" & vbCrLf & "                                                                    "))
         Dim check4 As HtmlInputCheckBox = __BuildControl__control36()
         parser.AddParsedSubObject(check4)
-        parser.AddParsedSubObject(New LiteralControl("<label" & vbCrLf & "                                                                        for=""rptBooking_chkReschedule"">Reschedule</label>" & vbCrLf & "                                                                    "))
+        parser.AddParsedSubObject(New LiteralControl("<label" & vbCrLf & "                                                                        for=""rptBooking_ctl00_chkReschedule"">Reschedule</label>" & vbCrLf & "                                                                    "))
         Dim check5 As HtmlInputCheckBox = __BuildControl__control37()
         parser.AddParsedSubObject(check5)
         parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(5535, 791, True))
@@ -430,7 +430,7 @@ Partial Public Class theatre_theatrebookingbegning_aspx
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControl__control75() As HtmlSelect
-        Dim selectControl As New HtmlSelect()
+        Dim selectControl As New StaticHtmlSelect()
         selectControl.TemplateControl = Me
         selectControl.ID = "cmbItemPriority"
         CType(selectControl, IAttributeAccessor).SetAttribute("style", "width: 60px;")

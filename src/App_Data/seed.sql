@@ -4,7 +4,7 @@ INSERT INTO HOSPITAL_SETTING VALUES ('MH01', 2);
 INSERT INTO THEATRE VALUES ('TH1', 'Main Theatre'), ('TH2', 'Day Care Theatre');
 INSERT INTO OT_TABLE VALUES ('OT1', 'TH1', 'Table 1'), ('OT2', 'TH1', 'Table 2'), ('OT3', 'TH2', 'Table A');
 INSERT INTO ANAESTHESIA VALUES ('GA', 'General'), ('LA', 'Local'), ('SA', 'Spinal');
-INSERT INTO DOCTOR VALUES ('D01', 'Dr Asha Menon', 'TH1', 'GA'), ('D02', 'Dr Ravi Nair', 'TH2', 'LA'), ('D03', 'Dr Lena Joseph', NULL, NULL);
+INSERT INTO DOCTOR VALUES ('D01', 'Asha Menon', 'TH1', 'GA'), ('D02', 'Ravi Nair', 'TH2', 'LA'), ('D03', 'Lena Joseph', NULL, NULL);
 INSERT INTO SURGERY VALUES ('S01', 'Appendectomy', 1.5), ('S02', 'Cholecystectomy', 2), ('S03', 'Hernia Repair', 1), ('S04', 'Knee Arthroscopy', 1.5);
 INSERT INTO ICD VALUES ('K35.8', 'Acute appendicitis', 'ICD-10'), ('K80.2', 'Gallstones', 'ICD-10'), ('K40.9', 'Inguinal hernia', 'ICD-10'), ('M23.2', 'Meniscus tear', 'ICD-10');
 INSERT INTO EQUIPMENT VALUES ('EQ1', 'Laparoscope'), ('EQ2', 'C-Arm'), ('EQ3', 'Diathermy');
