@@ -14,7 +14,8 @@ fcgi_port=$((port + 1000))
 mkdir -p "$root/Scripts"
 ln -sf /usr/share/javascript/jquery/jquery.min.js "$root/Scripts/jquery.min.js"
 run=$(mktemp -d)
-mkdir -p "$run/tmp"
+# nginx's workers (not root) buffer large form posts and pages in tmp/.
+mkdir -p "$run/tmp" && chmod 711 "$run" && chmod 777 "$run/tmp"
 cat > "$run/nginx.conf" <<CONF
 worker_processes 1;
 pid $run/nginx.pid;

@@ -131,4 +131,164 @@ Public Class PageTests
         page.Click("btnSearch", New Dictionary(Of String, String) From {{"txtPatid", "P9999"}})
         Assert.Contains(Warning("Please enter a valid patient ID"), page.Html)
     End Sub
+
+    <Fact>
+    Public Sub J6_AddsARowAndWarnsOnABadEntry()
+        Const Direct As String = "Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3"
+        Dim page As Browser = New Browser().Open(Direct).Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(5, 9), At(5, 10)))
+        Assert.Equal("Hernia Repair", page.Value("rptBooking_ctl01_txtItemSurgery_0"))
+        Assert.Equal(At(5, 9), page.Value("rptBooking_ctl01_txtItemScheTime_0"))
+        Assert.Equal("Y", page.Value("rptBooking_ctl01_hdnItemPrimary_0"))
+        Assert.Contains("id=""rptBookingDetHead_ctl01_imgEdit_0""", page.Html)
+
+        page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "1", At(5, 9.5), At(5, 10.5)))
+        Assert.Contains(Warning("Schedule start time overlapped with another date"), page.Html)
+        Assert.DoesNotContain("rptBooking_ctl02_txtItemSurgery_1", page.Html)
+
+        Dim warnings As New Dictionary(Of String, Dictionary(Of String, String)) From {
+            {"Please select any surgery", Surgery("", "", "1", At(5, 9), At(5, 10))},
+            {"Surgery duration should be greater than zero ", Surgery("S03", "Hernia Repair", "0", At(5, 9), At(5, 10))},
+            {"Schedule time should be greater than parameter back time", Surgery("S03", "Hernia Repair", "1", At(-3, 9), At(5, 10))},
+            {"Approx. end time should be greater than start date", Surgery("S03", "Hernia Repair", "1", At(5, 10), At(5, 9))}}
+        For Each entered In warnings
+            Assert.Contains(Warning(entered.Key), New Browser().Open(Direct).Click(Entry("imgAdd"), entered.Value).Html)
+        Next
+        page = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03").Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(5, 9), At(5, 10)))
+        Assert.Contains(Warning("Please select any theatre"), page.Html)
+        page = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH1&tbl=OT2").Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(4, 10.5), At(4, 11.5)))
+        Assert.Contains(Warning("The OT table is already booked for this time"), page.Html)
+    End Sub
+
+    <Fact>
+    Public Sub J7_EditsARowInPlace()
+        Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
+        page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(11, 9), At(11, 10)))
+        page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "1", At(11, 13), At(11, 14), primary:=False))
+        page.Click("rptBooking$ctl02$imgEdit")
+        Assert.Equal("Appendectomy", page.Value("rptBooking_ctl00_txtHeadSurgery"))
+        page.Click("rptBookingDetHead$ctl01$imgEdit", New Dictionary(Of String, String) From {{Entry("txtHeadSurgery"), ""}, {Entry("txtDuration"), ""}})
+        Assert.Equal("Hernia Repair", page.Value("rptBooking_ctl00_txtHeadSurgery"))
+        Assert.Equal("1", page.Value("rptBooking_ctl00_txtDuration"))
+        Assert.Equal(At(11, 9), page.Value("rptBooking_ctl00_txtShFrmTime"))
+        Assert.Equal("LA", page.Value("rptBooking_ctl00_hidAnsType"))
+
+        page.Click(Entry("imgAdd"), New Dictionary(Of String, String) From {{Entry("txtDuration"), "2"}, {Entry("txtSchedEndTime"), At(11, 11)}, {Entry("chkHeadPrimary"), "on"}})
+        Assert.Equal("2", page.Value("rptBooking_ctl01_txtItemDuration_0"))
+        Assert.Equal(At(11, 11), page.Value("rptBooking_ctl01_txtItemSchedEndTime_0"))
+        Assert.Equal("Appendectomy", page.Value("rptBooking_ctl02_txtItemSurgery_1"))
+        Assert.DoesNotContain("txtItemSurgery_2", page.Html)
+    End Sub
+
+    <Fact>
+    Public Sub J8_DeletesARowAndSaveCancelsASavedOne()
+        Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
+        page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(9, 9), At(9, 10)))
+        page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "1", At(9, 11), At(9, 12), primary:=False))
+        page.Click("rptBooking$ctl02$imgDel")
+        Assert.DoesNotContain("Appendectomy", page.Html.Substring(page.Html.IndexOf("tblBookingLines")))
+
+        page.Click("btnSave")
+        Dim tbSlno As String = page.Value("rptBooking_ctl01_hidHeadTbslno_0")
+        Assert.Equal("BKD", _site.Query("SELECT TBC_STATUS FROM THEATRE_BOOKING WHERE TB_SLNO = '" & tbSlno & "'").Rows(0)(0))
+        page.Click("rptBooking$ctl01$imgDel")
+        Assert.DoesNotContain("rptBooking_ctl01_txtItemSurgery_0", page.Html)
+        Assert.Equal("1", page.Fields()("rptBookingDetHead$ctl01$hidRemoved"))
+        page.Click("btnSave")
+        Assert.Contains("ShowError('Info','Data saved successfully')", page.Html)
+        Assert.Equal("CAN", _site.Query("SELECT TBC_STATUS FROM THEATRE_BOOKING WHERE TB_SLNO = '" & tbSlno & "'").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub J9_PicksFromThePendingList()
+        Dim page As Browser = New Browser().Open("Frmpage=PendSurReq&SrSlno=SR002&UniSrSlno=RQ002&thtr=TH2&tbl=OT3&time=" & Uri.EscapeDataString(At(2, 9)))
+        page.Click("btnOk")
+        Assert.Equal("Cholecystectomy", page.Value("rptBooking_ctl01_txtItemSurgery_0"))
+        Assert.Equal(At(2, 9), page.Value("rptBooking_ctl01_txtItemScheTime_0"))
+        Assert.Equal(At(2, 11), page.Value("rptBooking_ctl01_txtItemSchedEndTime_0"))
+        Assert.Equal("Hernia Repair", page.Value("rptBooking_ctl02_txtItemSurgery_1"))
+        Assert.Equal(At(2, 11), page.Value("rptBooking_ctl02_txtItemScheTime_1"))
+        Assert.Equal(At(2, 12), page.Value("rptBooking_ctl02_txtItemSchedEndTime_1"))
+        Assert.Equal("2", page.Value("rptBooking_ctl02_hidPriority_1"))
+        Assert.Contains("_imgEdit_0]').trigger('click')", page.Html)
+
+        page = New Browser().Open("Frmpage=PendSurReq&SrSlno=SR002&UniSrSlno=RQ002&time=" & Uri.EscapeDataString(At(2, 9)))
+        page.Click("btnOk", New Dictionary(Of String, String) From {{"rptSurgeryList$ctl01$chkAddSurgery", Nothing}, {"rptSurgeryList$ctl02$chkAddSurgery", Nothing}})
+        Assert.Contains("SetDialog();ShowError('Warning','Must select any request')", page.Html)
+    End Sub
+
+    <Fact>
+    Public Sub J10_AddsEquipmentToTheEntryAndSavesItWithTheRow()
+        Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
+        For Each equipment In {"EQ2|C-Arm", "EQ2|C-Arm", "EQ3|Diathermy"}
+            page.Click(Entry("btnaddEquipment"), New Dictionary(Of String, String) From {{Entry("hdnEQCODE"), equipment.Split("|"c)(0)}, {Entry("txtEquipment"), equipment.Split("|"c)(1)}})
+        Next
+        Assert.Equal("C-Arm", page.Text("rptBooking_ctl00_rptEquipmentHead_ctl01_lblEqName_0"))
+        Assert.Equal("Diathermy", page.Text("rptBooking_ctl00_rptEquipmentHead_ctl02_lblEqName_1"))
+        Assert.DoesNotContain("lblEqName_2", page.Html)
+        page.Click("rptBooking$ctl00$rptEquipmentHead$ctl02$ImgSDelete")
+        Assert.DoesNotContain("Diathermy", page.Html)
+
+        page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(8, 9), At(8, 10)))
+        Assert.Equal("EQ2", page.Value("rptBooking_ctl01_rptEquipment_0_ctl01_hdnEquipmentCode_0"))
+        page.Click("btnSave")
+        Dim tbSlno As String = page.Value("rptBooking_ctl01_hidHeadTbslno_0")
+        Assert.Equal("EQ2", _site.Query("SELECT EQ_CODE FROM THEATRE_BOOKING_EQUIPMENT WHERE TB_SLNO = '" & tbSlno & "'").Rows(0)(0))
+        Assert.Equal("C-Arm", page.Value("rptBooking_ctl01_txtItemEquipment_0"))
+    End Sub
+
+    <Fact>
+    Public Sub J11_CopiesThePrimarySurgeryIntoTheEntry()
+        Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
+        page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1.5", At(12, 9), At(12, 10.5)))
+        page.Click("btnCopyNew", New Dictionary(Of String, String) From {{Entry("txtDuration"), ""}, {Entry("txtShFrmTime"), ""}, {Entry("hidAnsType"), ""}})
+        Assert.Equal("1.5", page.Value("rptBooking_ctl00_txtDuration"))
+        Assert.Equal(At(12, 9), page.Value("rptBooking_ctl00_txtShFrmTime"))
+        Assert.Equal(At(12, 10.5), page.Value("rptBooking_ctl00_txtSchedEndTime"))
+        Assert.Equal("LA", page.Value("rptBooking_ctl00_hidAnsType"))
+        Assert.Equal("OT3", page.Value("hidThTable"))
+    End Sub
+
+    <Fact>
+    Public Sub J12_SavesTheBookingAndWarnsWhatIsMissing()
+        Assert.Contains(Warning("Please enter a valid patient ID"), New Browser().Open("Frmpage=Direct").Click("btnSave").Html)
+        Assert.Contains(Warning("Please select any theatre"), New Browser().Open("Frmpage=Direct&Pt_No=P0001&DoCode=D03").Click("btnSave").Html)
+        Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0002&DoCode=D03&thtr=TH2&tbl=OT3")
+        page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(6, 15), At(6, 16))).Click("btnSave")
+        Assert.Contains(Warning("Doctor cannot be blank"), page.Html)
+        page = New Browser().Open("Frmpage=Direct&Pt_No=P0001&DoCode=D03&thtr=TH1&tbl=OT1")
+        page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(6, 9), At(6, 10), primary:=False)).Click("btnSave")
+        Assert.Contains(Warning("Please set one surgery as primary"), page.Html)
+
+        page = New Browser().Open("Frmpage=Direct&Pt_No=P0001&DoCode=D03&thtr=TH1&tbl=OT1")
+        page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "1", At(6, 9), At(6, 10))).Click("btnSave")
+        Assert.Contains("ShowError('Info','Data saved successfully')", page.Html)
+        Dim tbSlno As String = page.Value("rptBooking_ctl01_hidHeadTbslno_0")
+        Assert.NotEqual("", tbSlno)
+        Assert.Equal("1", page.Value("rptBooking_ctl01_hidSaved_0"))
+        Dim booking As DataRow = _site.Query("SELECT * FROM THEATRE_BOOKING WHERE TB_SLNO = '" & tbSlno & "'").Rows(0)
+        Assert.Equal({"P0001", "IP001", "I", "D01", "TH1", "OT1", "S01", "LA", "BKD"},
+                     {booking("PT_NO"), booking("IP_NO"), booking("PAT_TYPE"), booking("DO_CODE"), booking("TH_CODE"), booking("OT_CODE"), booking("SR_CODE"), booking("AN_CODE"), booking("TBC_STATUS")})
+    End Sub
+
+    <Fact>
+    Public Sub J13_ShowsAndSavesTheDiagnoses()
+        Dim page As Browser = New Browser().Open("Frmpage=PendSurReq&SrSlno=SR006&UniSrSlno=RQ005&thtr=TH1&tbl=OT1&time=" & Uri.EscapeDataString(At(10, 8)))
+        page.Click("btnOk")
+        Assert.Equal("K80.2", page.Value("rptBooking_ctl01_RptDiagnosis_0_ctl01_hidDiagCode_0"))
+        Assert.Matches("<option selected=""selected"" value=""2"">Final", Selected(page, "rptBooking_ctl01_RptDiagnosis_0_ctl01_cmbDiagType_0"))
+        Assert.Matches("<option selected=""selected"" value=""2"">Secondary", Selected(page, "rptBooking_ctl02_RptDiagnosis_1_ctl01_cmbDiagLevel_0"))
+        page.Click("btnSave")
+        Assert.Contains("ShowError('Info','Data saved successfully')", page.Html)
+        Dim saved As DataTable = _site.Query("SELECT b.SR_SLNO, d.IC_CODE, d.SDN_PRIMARY, d.SDN_REPORT FROM THEATRE_BOOKING_DIAGNOSIS d JOIN THEATRE_BOOKING b ON b.TB_SLNO = d.TB_SLNO WHERE b.SR_SLNO IN ('SR006', 'SR007') ORDER BY b.SR_SLNO")
+        Assert.Equal({"SR006", "K80.2", "1", "2", "SR007", "K40.9", "2", "1"}, saved.Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
+
+        page = New Browser().Open("Tbslno=1&Pt_No=P0001")
+        Assert.Equal("K40.9", page.Value("rptBooking_ctl01_RptDiagnosis_0_ctl01_hidDiagCode_0"))
+        Assert.Matches("<option selected=""selected"" value=""2"">Final", Selected(page, "rptBooking_ctl01_RptDiagnosis_0_ctl01_cmbDiagType_0"))
+    End Sub
+
+    Private Shared Function Selected(ByVal page As Browser, ByVal id As String) As String
+        Dim start As Integer = page.Html.IndexOf("id=""" & id & """")
+        Return page.Html.Substring(start, page.Html.IndexOf("</select>", start) - start)
+    End Function
 End Class

@@ -20,8 +20,11 @@ INSERT INTO SURGERY_REQUEST (SR_SLNO, RQ_UNIQSLNO, PT_NO, RQ_DOCODE, RQ_DATE, RQ
     ('SR002', 'RQ002', 'P0002', 'D02', datetime('now', 'localtime', 'start of day', '-1 day', '+11 hours'), datetime('now', 'localtime', 'start of day', '+2 days', '+9 hours'), 'S02', 'Diabetic', 'N', 'Y', 'LA', 1, 'N', NULL, NULL, 'P'),
     ('SR003', 'RQ002', 'P0002', 'D02', datetime('now', 'localtime', 'start of day', '-1 day', '+11 hours'), datetime('now', 'localtime', 'start of day', '+2 days', '+9 hours'), 'S03', NULL, 'Y', 'N', 'LA', 2, 'N', NULL, NULL, 'P'),
     ('SR004', 'RQ003', 'P0003', 'D02', datetime('now', 'localtime', 'start of day', '-2 days', '+9 hours'), datetime('now', 'localtime', 'start of day', '+3 days', '+14 hours'), 'S04', NULL, 'N', 'Y', 'SA', 1, 'Y', 'Warfarin 5 mg', 5, 'P'),
-    ('SR005', 'RQ004', 'P0001', 'D01', datetime('now', 'localtime', 'start of day', '-3 days', '+9 hours'), datetime('now', 'localtime', 'start of day', '+4 days', '+10 hours'), 'S03', NULL, 'N', 'Y', 'GA', 1, 'N', NULL, NULL, 'S');
-INSERT INTO SURGERY_REQUEST_DIAGNOSIS VALUES ('SR001', 'K35.8', 1, 1), ('SR002', 'K80.2', 1, 2), ('SR003', 'K40.9', 2, 1), ('SR004', 'M23.2', 1, 1);
+    ('SR005', 'RQ004', 'P0001', 'D01', datetime('now', 'localtime', 'start of day', '-3 days', '+9 hours'), datetime('now', 'localtime', 'start of day', '+4 days', '+10 hours'), 'S03', NULL, 'N', 'Y', 'GA', 1, 'N', NULL, NULL, 'S'),
+    ('SR006', 'RQ005', 'P0003', 'D02', datetime('now', 'localtime', 'start of day', '-1 day', '+12 hours'), datetime('now', 'localtime', 'start of day', '+10 days', '+8 hours'), 'S02', 'Second opinion taken', 'N', 'Y', 'GA', 1, 'N', NULL, NULL, 'P'),
+    ('SR007', 'RQ005', 'P0003', 'D02', datetime('now', 'localtime', 'start of day', '-1 day', '+12 hours'), datetime('now', 'localtime', 'start of day', '+10 days', '+8 hours'), 'S03', NULL, 'N', 'N', 'GA', 2, 'N', NULL, NULL, 'P');
+INSERT INTO SURGERY_REQUEST_DIAGNOSIS VALUES ('SR001', 'K35.8', 1, 1), ('SR002', 'K80.2', 1, 2), ('SR003', 'K40.9', 2, 1), ('SR004', 'M23.2', 1, 1),
+    ('SR006', 'K80.2', 1, 2), ('SR007', 'K40.9', 2, 1);
 INSERT INTO SURGERY_REQUEST_EQUIPMENT VALUES ('SR001', 'EQ1'), ('SR002', 'EQ1'), ('SR002', 'EQ3');
 INSERT INTO THEATRE_BOOKING (ID, TB_SLNO, TB_SLNOUNIQ, MH_CODE, PT_NO, PAT_TYPE, IP_NO, VISIT_KEY, VISIT_KEY_UNIQ, SR_SLNO, SR_CODE,
     DO_CODE, TH_CODE, OT_CODE, AN_CODE, IC_CODE, TBD_STARTDATE, TBD_ENDDATE, DURATION, PRIORITY, REMARKS, EMERGENCY, RESCHEDULE,
