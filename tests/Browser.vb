@@ -12,16 +12,21 @@ Public Class Browser
     Public Property Address As String
     Public Property Html As String
     Public Property Status As Integer
+    Private ReadOnly _port As Integer
+
+    Public Sub New(Optional ByVal port As Integer = Site.Port)
+        _port = port
+    End Sub
 
     Public Function Open(ByVal query As String) As Browser
-        Return Send(Site.Url(query), Nothing)
+        Return Send(Site.Url(query, _port), Nothing, False)
     End Function
 
     ''' <summary>
     ''' Posts the form back; a value of Nothing clears that field (an unchecked box). A clicked HtmlInputButton is named by its id through __EVENTTARGET; a
     ''' Button by its name; an ImageButton by its name with ".x" and ".y".
     ''' </summary>
-    Public Function Click(ByVal clicked As String, Optional ByVal values As Dictionary(Of String, String) = Nothing) As Browser
+    Public Function Click(ByVal clicked As String, Optional ByVal values As Dictionary(Of String, String) = Nothing, Optional ByVal partialPostback As Boolean = False) As Browser
         Dim form As Dictionary(Of String, String) = Fields()
         If values IsNot Nothing Then
             For Each pair In values
@@ -38,8 +43,13 @@ Public Class Browser
         Else
             form("__EVENTTARGET") = clicked
         End If
+        If partialPostback Then
+            ' The UpdatePanel's partial postback, as the page's script manager sends it.
+            form("script1") = "updMessage|" & clicked
+            form("__ASYNCPOST") = "true"
+        End If
         Dim action As String = WebUtility.HtmlDecode(Regex.Match(Html, "<form [^>]*action=""([^""]*)""").Groups(1).Value)
-        Return Send(New Uri(New Uri(Address), action).ToString(), String.Join("&", form.Select(Function(f) Uri.EscapeDataString(f.Key) & "=" & Uri.EscapeDataString(f.Value))))
+        Return Send(New Uri(New Uri(Address), action).ToString(), String.Join("&", form.Select(Function(f) Uri.EscapeDataString(f.Key) & "=" & Uri.EscapeDataString(f.Value))), partialPostback)
     End Function
 
     ''' <summary>The form's fields as a browser would post them now.</summary>
@@ -89,9 +99,10 @@ Public Class Browser
         Return If(found.Success, WebUtility.HtmlDecode(found.Groups(1).Value), Nothing)
     End Function
 
-    Private Function Send(ByVal url As String, ByVal body As String) As Browser
+    Private Function Send(ByVal url As String, ByVal body As String, ByVal partialPostback As Boolean) As Browser
         Dim request As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
         request.CookieContainer = _cookies
+        If partialPostback Then request.Headers.Add("X-MicrosoftAjax", "Delta=true")
         If body IsNot Nothing Then
             request.Method = "POST"
             request.ContentType = "application/x-www-form-urlencoded"

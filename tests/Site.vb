@@ -10,10 +10,16 @@ Public Class Site
 
     Public Const Port As Integer = 8091
     Public Shared ReadOnly Repo As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", ".."))
-    Public Shared ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "theatre-site-" & Port)
+    Public ReadOnly Root As String
     Private ReadOnly _host As Process
 
     Public Sub New()
+        Me.New(Port, True)
+    End Sub
+
+    ''' <summary>A site on its own port; without sign-in, its web.config names no user or hospital code.</summary>
+    Friend Sub New(ByVal onPort As Integer, ByVal signedIn As Boolean)
+        Root = Path.Combine(Path.GetTempPath(), "theatre-site-" & onPort)
         If Directory.Exists(Root) Then Directory.Delete(Root, True)
         Dim src As String = Path.Combine(Repo, "src")
         For Each file As String In Directory.GetFiles(src, "*", SearchOption.AllDirectories)
@@ -22,7 +28,11 @@ Public Class Site
             Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(Root, relative)))
             System.IO.File.Copy(file, Path.Combine(Root, relative))
         Next
-        Dim start As New ProcessStartInfo("bash", Path.Combine(Repo, "start.sh") & " " & Port & " " & Root) With {.UseShellExecute = False}
+        If Not signedIn Then
+            Dim config As String = Path.Combine(Root, "web.config")
+            System.IO.File.WriteAllText(config, Text.RegularExpressions.Regex.Replace(System.IO.File.ReadAllText(config), "<add key=""(UserCode|HoCode)""[^>]*>", ""))
+        End If
+        Dim start As New ProcessStartInfo("bash", Path.Combine(Repo, "start.sh") & " " & onPort & " " & Root) With {.UseShellExecute = False}
         start.EnvironmentVariables("SKIP_BUILD") = "1"
         _host = Process.Start(start)
         Dim until As Date = Date.Now.AddSeconds(90)
@@ -30,16 +40,21 @@ Public Class Site
             Threading.Thread.Sleep(500)
             Try
                 Using client As New WebClient()
-                    client.DownloadString(Url(""))
+                    client.DownloadString(Url("", onPort))
                     Exit Do
                 End Using
+            Catch ex As WebException When ex.Response IsNot Nothing AndAlso CType(ex.Response, HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized
+                Exit Do
             Catch ex As WebException When Date.Now < until
+            Catch
+                Dispose()
+                Throw
             End Try
         Loop
     End Sub
 
-    Public Shared Function Url(ByVal query As String) As String
-        Return "http://127.0.0.1:" & Port & "/Theatre/TheatreBookingBegning.aspx" & If(query = "", "", "?" & query)
+    Public Shared Function Url(ByVal query As String, Optional ByVal onPort As Integer = Port) As String
+        Return "http://127.0.0.1:" & onPort & "/Theatre/TheatreBookingBegning.aspx" & If(query = "", "", "?" & query)
     End Function
 
     ''' <summary>Runs SQL against the site's database and returns the result.</summary>
