@@ -12,7 +12,7 @@ fcgi_port=$((port + 1000))
 [ "${SKIP_BUILD:-}" = 1 ] || dotnet build "$here/src/App.vbproj" -nologo -v q
 # jQuery comes from Debian's libjs-jquery.
 mkdir -p "$root/Scripts"
-ln -sf /usr/share/javascript/jquery/jquery.min.js "$root/Scripts/jquery.min.js"
+cp /usr/share/javascript/jquery/jquery.min.js "$root/Scripts/jquery.min.js"
 run=$(mktemp -d)
 # nginx's workers (not root) buffer large form posts and pages in tmp/.
 mkdir -p "$run/tmp" && chmod 711 "$run" && chmod 777 "$run/tmp"
