@@ -36,6 +36,35 @@ Public Class HelperTests
         Assert.Contains("Exception: Invalid Schedule From Time", File.ReadAllText(Path.Combine(_site.Root, "App_Data", "app.log")))
     End Sub
 
+    ''' <summary>The page as Debian's headless Chromium leaves it after its scripts ran, and what they logged.</summary>
+    Private Shared Function InChromium(ByVal query As String, ByRef console As String) As String
+        Dim start As New Diagnostics.ProcessStartInfo("chromium", "--headless --no-sandbox --disable-gpu --no-first-run --disable-background-networking " &
+            "--disable-component-update --disable-sync --user-data-dir=" & Path.Combine(Path.GetTempPath(), "theatre-chromium") &
+            " --enable-logging=stderr --v=0 --virtual-time-budget=5000 --dump-dom """ & Site.Url(query) & """") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        Using browser As Diagnostics.Process = Diagnostics.Process.Start(start)
+            Dim logged As Threading.Tasks.Task(Of String) = browser.StandardError.ReadToEndAsync()
+            Dim dom As String = browser.StandardOutput.ReadToEnd()
+            browser.WaitForExit()
+            console = String.Join(vbLf, logged.Result.Split(ChrW(10)).Where(Function(l) l.Contains(":CONSOLE")))
+            Return dom
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub ThePagesScriptsRunInABrowserWithoutErrors()
+        Dim console As String = ""
+        Dim dom As String = InChromium("Frmpage=PendSurReq&SrSlno=SR004&UniSrSlno=RQ003&Cmodule=WE", console)
+        Assert.Equal("", console)
+        Assert.Contains("id=""divAlert"" style=""display: block;""", dom)
+        Assert.Contains("id=""DivHead"" class=""DivHead"" style=""display: none;", dom)
+        Assert.Contains("height: 35%;", dom.Substring(dom.IndexOf("id=""divSurgeryDet""")))
+        ' Opening a one-surgery request clicks the row's edit image, whose partial postback fills the entry.
+        dom = InChromium("Frmpage=PendSurReq&SrSlno=SR001&UniSrSlno=RQ001&thtr=TH1&tbl=OT1", console)
+        Assert.Equal("", console)
+        Assert.Matches("id=""rptBooking_ctl00_txtHeadSurgery""[^>]*value=""Appendectomy""", dom)
+    End Sub
+
     <Fact>
     Public Sub ASessionWithoutSignInIsRefused()
         Using unsigned As New Site(Site.Port + 1, False)
