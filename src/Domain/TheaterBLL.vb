@@ -87,9 +87,10 @@ Namespace Cylaza.Mediware.CAS.Domain
                 "WHERE b.MH_CODE = @p0 AND b.TBC_STATUS <> 'CAN' AND " & filter & " ORDER BY b.ID", hoCode, ptNo, doCode)
             result.Columns.Add("ScheStrTime")
             result.Columns.Add("ScheEndTime")
+            Dim times As New GenFunction()
             For Each row As DataRow In result.Rows
-                row("ScheStrTime") = CDate(row("TBD_STARTDATE")).ToString("dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
-                row("ScheEndTime") = CDate(row("TBD_ENDDATE")).ToString("dd/MM/yyyy hh:mm tt", CultureInfo.InvariantCulture)
+                row("ScheStrTime") = times.GetDateString(CDate(row("TBD_STARTDATE")), "dd/MM/yyyy hh:mm tt")
+                row("ScheEndTime") = times.GetDateString(CDate(row("TBD_ENDDATE")), "dd/MM/yyyy hh:mm tt")
             Next
             Return result
         End Function
