@@ -287,6 +287,40 @@ Public Class PageTests
         Assert.Matches("<option selected=""selected"" value=""2"">Final", Selected(page, "rptBooking_ctl01_RptDiagnosis_0_ctl01_cmbDiagType_0"))
     End Sub
 
+    <Fact>
+    Public Sub J14_FillsTheEntrysCodesFromTypedLookUps()
+        Using chrome As New Chrome()
+            chrome.Open(Site.Url("Frmpage=Direct&Pt_No=P0003&DoCode=D01&thtr=TH1&tbl=OT2"))
+            ' A surgery name typed but not chosen has no code.
+            chrome.Type("#rptBooking_ctl00_txtHeadSurgery", "Appendectomy")
+            Choose(chrome, "#rptBooking_ctl00_txtAnsType", "gen", "General")
+            chrome.Type("#rptBooking_ctl00_txtDuration", "1.5")
+            ' The start and end times as their picker sets them.
+            chrome.Run("$('#rptBooking_ctl00_txtShFrmTime').val('" & At(16, 9) & "'); $('#rptBooking_ctl00_txtSchedEndTime').val('" & At(16, 10.5) & "');")
+            chrome.Click("#rptBooking_ctl00_imgAdd")
+            chrome.WaitFor("$('#divMessage:visible').text() == 'Warning: Please select any surgery'")
+            ' Choosing an equipment adds it to the entry; that postback takes the warning away.
+            Choose(chrome, "#rptBooking_ctl00_txtEquipment", "arm", "C-Arm")
+            chrome.WaitFor("$('#rptBooking_ctl00_rptEquipmentHead_ctl01_lblEqName_0').text() == 'C-Arm'")
+            Assert.False(CBool(chrome.Run("return $('#divMessage').is(':visible');")))
+            Choose(chrome, "#rptBooking_ctl00_txtHeadSurgery", "appen", "Appendectomy")
+            chrome.Click("#rptBooking_ctl00_imgAdd")
+            chrome.WaitFor("$('#rptBooking_ctl01_txtItemSurgery_0').val() == 'Appendectomy'")
+            chrome.Click("#btnSave")
+            chrome.WaitFor("$('#divMessage:visible').text() == 'Info: Data saved successfully'")
+        End Using
+        Dim booking As DataRow = _site.Query("SELECT b.SR_CODE, b.AN_CODE, e.EQ_CODE FROM THEATRE_BOOKING b JOIN THEATRE_BOOKING_EQUIPMENT e ON e.TB_SLNO = b.TB_SLNO " &
+                                             "WHERE b.PT_NO = 'P0003' AND b.OT_CODE = 'OT2'").Rows(0)
+        Assert.Equal({"S01", "GA", "EQ2"}, booking.ItemArray)
+    End Sub
+
+    ''' <summary>Types into a look-up box and chooses the first entry it lists, which must be the one named.</summary>
+    Private Shared Sub Choose(ByVal chrome As Chrome, ByVal box As String, ByVal typed As String, ByVal name As String)
+        chrome.Type(box, typed)
+        chrome.WaitFor("$('#divLookup:visible div').first().text() == '" & name & "'")
+        chrome.Click("#divLookup div")
+    End Sub
+
     Private Shared Function Selected(ByVal page As Browser, ByVal id As String) As String
         Dim start As Integer = page.Html.IndexOf("id=""" & id & """")
         Return page.Html.Substring(start, page.Html.IndexOf("</select>", start) - start)
