@@ -102,6 +102,9 @@ Public Class Browser
     Private Function Send(ByVal url As String, ByVal body As String, ByVal partialPostback As Boolean) As Browser
         Dim request As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
         request.CookieContainer = _cookies
+        ' Without timeouts, a request leaves no timer running (the test run's own limit stands instead).
+        request.Timeout = Threading.Timeout.Infinite
+        request.ReadWriteTimeout = Threading.Timeout.Infinite
         If partialPostback Then request.Headers.Add("X-MicrosoftAjax", "Delta=true")
         If body IsNot Nothing Then
             request.Method = "POST"

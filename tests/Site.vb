@@ -19,6 +19,9 @@ Public Class Site
 
     ''' <summary>A site on its own port; without sign-in, its web.config names no user or hospital code.</summary>
     Friend Sub New(ByVal onPort As Integer, ByVal signedIn As Boolean)
+        ' No timer is left behind by an idle connection (nor by a request's timeouts, see Browser.Send):
+        ' Mono's shutdown can abort its timer thread while it sorts live timers, and fail the run.
+        ServicePointManager.MaxServicePointIdleTime = Threading.Timeout.Infinite
         Root = Path.Combine(Path.GetTempPath(), "theatre-site-" & onPort)
         If Directory.Exists(Root) Then Directory.Delete(Root, True)
         Dim src As String = Path.Combine(Repo, "src")
@@ -39,11 +42,7 @@ Public Class Site
         Do
             Threading.Thread.Sleep(500)
             Try
-                Using client As New WebClient()
-                    client.DownloadString(Url("", onPort))
-                    Exit Do
-                End Using
-            Catch ex As WebException When ex.Response IsNot Nothing AndAlso CType(ex.Response, HttpWebResponse).StatusCode = HttpStatusCode.Unauthorized
+                Call New Browser(onPort).Open("")
                 Exit Do
             Catch ex As WebException When Date.Now < until
             Catch
