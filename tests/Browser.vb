@@ -99,12 +99,22 @@ Public Class Browser
         Return If(found.Success, WebUtility.HtmlDecode(found.Groups(1).Value), Nothing)
     End Function
 
-    Private Function Send(ByVal url As String, ByVal body As String, ByVal partialPostback As Boolean) As Browser
+    ''' <summary>
+    ''' A request that leaves no timer running once answered: no timeouts (the test run's own limit stands
+    ''' instead) and no idle timer on its connection. Mono's shutdown can abort its timer thread while it
+    ''' sorts live timers, and so fail a run whose tests all passed.
+    ''' </summary>
+    Friend Shared Function NewRequest(ByVal url As String) As HttpWebRequest
         Dim request As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
-        request.CookieContainer = _cookies
-        ' Without timeouts, a request leaves no timer running (the test run's own limit stands instead).
         request.Timeout = Threading.Timeout.Infinite
         request.ReadWriteTimeout = Threading.Timeout.Infinite
+        request.ServicePoint.MaxIdleTime = Threading.Timeout.Infinite
+        Return request
+    End Function
+
+    Private Function Send(ByVal url As String, ByVal body As String, ByVal partialPostback As Boolean) As Browser
+        Dim request As HttpWebRequest = NewRequest(url)
+        request.CookieContainer = _cookies
         If partialPostback Then request.Headers.Add("X-MicrosoftAjax", "Delta=true")
         If body IsNot Nothing Then
             request.Method = "POST"

@@ -33,11 +33,8 @@ Public Class Chrome
     End Sub
 
     Private Function Send(ByVal method As String, ByVal path As String, Optional ByVal body As Object = Nothing) As Object
-        Dim request As HttpWebRequest = CType(WebRequest.Create("http://127.0.0.1:" & DriverPort & "/session" & If(_session Is Nothing, "", "/" & _session) & path), HttpWebRequest)
+        Dim request As HttpWebRequest = Browser.NewRequest("http://127.0.0.1:" & DriverPort & "/session" & If(_session Is Nothing, "", "/" & _session) & path)
         request.Method = method
-        ' Without timeouts, a request leaves no timer running (the test run's own limit stands instead).
-        request.Timeout = Threading.Timeout.Infinite
-        request.ReadWriteTimeout = Threading.Timeout.Infinite
         request.ContentType = "application/json"
         If body IsNot Nothing Then
             Dim bytes As Byte() = Encoding.UTF8.GetBytes(_json.Serialize(body))

@@ -19,9 +19,6 @@ Public Class Site
 
     ''' <summary>A site on its own port; without sign-in, its web.config names no user or hospital code.</summary>
     Friend Sub New(ByVal onPort As Integer, ByVal signedIn As Boolean)
-        ' No timer is left behind by an idle connection (nor by a request's timeouts, see Browser.Send):
-        ' Mono's shutdown can abort its timer thread while it sorts live timers, and fail the run.
-        ServicePointManager.MaxServicePointIdleTime = Threading.Timeout.Infinite
         Root = Path.Combine(Path.GetTempPath(), "theatre-site-" & onPort)
         If Directory.Exists(Root) Then Directory.Delete(Root, True)
         Dim src As String = Path.Combine(Repo, "src")
@@ -42,8 +39,9 @@ Public Class Site
         Do
             Threading.Thread.Sleep(500)
             Try
-                Call New Browser(onPort).Open("")
-                Exit Do
+                Dim status As Integer = New Browser(onPort).Open("").Status
+                If status = 200 OrElse status = 401 Then Exit Do
+                Throw New WebException("The site answers " & status)
             Catch ex As WebException When Date.Now < until
             Catch
                 Dispose()
