@@ -227,17 +227,19 @@ Public Partial Class Theatre_BopkingBegining
                         End If
                         '----  Child Surgery Validation
                         If hidSlno.Value.Trim.Length > 0 Then
-                        ElseIf CType(rptBooking.Controls(0).Controls(0).FindControl("chkHeadPrimary"), System.Web.UI.HtmlControls.HtmlInputCheckBox).Checked = True Then
+                        ElseIf CType(rptBooking.Controls(0).Controls(0).FindControl("chkHeadPrimary"), System.Web.UI.HtmlControls.HtmlInputCheckBox).Checked = True And _
+                            CType(rptBooking.Items(i).FindControl("hidRemoved"), System.Web.UI.HtmlControls.HtmlInputHidden).Value <> "1" Then
                             ' Both bounds are inclusive, so a new start equal to a listed row's
                             ' end counts as an overlap. For example, a listed row ending at 11:00
                             ' rejects a new start at 11:00. This test runs only for a primary
                             ' surgery and only when no row is being edited (hidSlno is empty).
-                            ' Every listed row takes part, including rows flagged as removed.
+                            ' Rows flagged as removed take no part. A new span that starts
+                            ' before a listed row and ends in or after it overlaps at its end.
                             If CDate(SchethTartig) >= CDate(chilSurTime) And CDate(SchethTartig) <= CDate(chiEndTime) Then
                                 _genFn.RunScript(Me, "ShowError('Warning','Schedule start time overlapped with another date');", False)
                                 CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                                 Exit Sub
-                            ElseIf CDate(SchethEndTartig) >= CDate(chilSurTime) And CDate(SchethEndTartig) <= CDate(chiEndTime) Then
+                            ElseIf CDate(SchethEndTartig) >= CDate(chilSurTime) And CDate(SchethTartig) <= CDate(chiEndTime) Then
                                 _genFn.RunScript(Me, "ShowError('Warning','Approximate schedule end time overlapped with another date');", False)
                                 CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                                 Exit Sub
@@ -457,9 +459,11 @@ Public Partial Class Theatre_BopkingBegining
                     ''''''''''''''''''''''''''' Equipment Ends
 
                 Case "DeleteItem"
-                    ' Clearing the mode here means an add after a delete always creates a new row,
-                    ' rather than overwriting the row that was being edited.
+                    ' Clearing the mode and the edited row's number here means an add after a
+                    ' delete always creates a new row, rather than overwriting the row that was
+                    ' being edited.
                     hdnMode.Value = ""
+                    hidSlno.Value = ""
 
                     If Request("Frmpage") = "PendSurReq" Then
                         'Nothing

@@ -255,8 +255,9 @@ Partial Public Class Theatre_BopkingBegining
             Select Case e.CommandName
                 Case "DeleteItem"
                     ' hdnMode is "" after a delete and "E" after an edit, when hidSlno also holds
-                    ' the edited item's slno.
+                    ' the edited item's slno. A delete clears both, so the next add is a new row.
                     hdnMode.Value = ""
+                    hidSlno.Value = ""
 
                     ' For any Frmpage other than PendSurReq or Direct, the header block and its
                     ' close button are hidden on the client.
@@ -269,14 +270,15 @@ Partial Public Class Theatre_BopkingBegining
                         End If
                     End If
                     ' The list is rebuilt from the values currently posted in rptBooking's items,
-                    ' so edits typed into item fields survive a delete. Every item whose
-                    ' hidItemSlno equals the command argument is dropped, duplicates included.
+                    ' so edits typed into item fields survive a delete. An unsaved item whose
+                    ' hidItemSlno equals the command argument is dropped, while a saved one stays
+                    ' flagged Removed=1 so that Save cancels it.
                     With Me.rptBooking
                         dtTempDt.Clear()
                         For i = 0 To Me.rptBooking.Items.Count - 1
                             s = CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
                             c = CType(.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value
-                            If e.CommandArgument <> c Then
+                            If e.CommandArgument <> c Or s = 1 Then
                                 dr = dtTempDt.NewRow
                                 dr("SurgCode") = CType(.Items(i).FindControl("hidItemSurCode"), HtmlInputHidden).Value
                                 dr("SugeryName") = CType(.Items(i).FindControl("txtItemSurgery"), HtmlInputText).Value
@@ -368,9 +370,9 @@ Partial Public Class Theatre_BopkingBegining
                                 CType(Me.rptBooking.Controls(0).Controls(0).FindControl("chkHeadPrimary"), HtmlInputCheckBox).Checked = IIf(CType(.Items(j).FindControl("hdnItemPrimary"), HtmlInputHidden).Value = "Y", True, False)
 
                                 DirectCast(Me.rptBooking.Controls(0).Controls(0).FindControl("txtDuration"), HtmlInputText).Value = CType(.Items(j).FindControl("txtItemDuration"), HtmlInputText).Value
-                                ' A start or end time that does not parse stops the copy. The
-                                ' exception is only logged, so header fields set before this point
-                                ' keep their new values and no message is shown.
+                                ' A start or end time that does not parse stops the copy. Header
+                                ' fields set before this point keep their new values, and the
+                                ' Catch below shows the generic error.
                                 If Me._genFn.ConvertToDate(CType(.Items(j).FindControl("txtItemScheTime"), HtmlInputText).Value.Trim.Trim, dtStartTime, "dd/MM/yyyy hh:mm tt") = False Then
                                     Throw New Exception("Invalid Schedule From Time")
                                 End If
@@ -462,8 +464,9 @@ Partial Public Class Theatre_BopkingBegining
 
             End Select
         Catch ex As Exception
-            ' Unlike btnOk, failures here are only logged and no error is shown to the user.
+            ' As in btnOk, failures here are logged and a generic error is shown.
             Me._genFn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            Me._genFn.RunScript(Me, "ShowError('Error','Error  ');", True)
         End Try
     End Sub
 End Class

@@ -117,6 +117,7 @@ Public Class PageTests
         Assert.Equal("OP-1001", page.Value("HidVisitKey"))
         Assert.Contains("_imgAdd]').hide()", page.Html)
         Assert.True(page.Disabled("btnSave"))
+
     End Sub
 
     <Fact>
@@ -143,6 +144,8 @@ Public Class PageTests
 
         page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "1", At(5, 9.5), At(5, 10.5)))
         Assert.Contains(Warning("Schedule start time overlapped with another date"), page.Html)
+        page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "2", At(5, 8.5), At(5, 10.5)))
+        Assert.Contains(Warning("Approximate schedule end time overlapped with another date"), page.Html)
         Assert.DoesNotContain("rptBooking_ctl02_txtItemSurgery_1", page.Html)
 
         Dim warnings As New Dictionary(Of String, Dictionary(Of String, String)) From {
@@ -177,6 +180,12 @@ Public Class PageTests
         Assert.Equal(At(11, 11), page.Value("rptBooking_ctl01_txtItemSchedEndTime_0"))
         Assert.Equal("Appendectomy", page.Value("rptBooking_ctl02_txtItemSurgery_1"))
         Assert.DoesNotContain("txtItemSurgery_2", page.Html)
+
+        ' An add after editing one row and deleting another lists the new surgery.
+        page.Click("rptBooking$ctl01$imgEdit").Click("rptBooking$ctl02$imgDel")
+        page.Click(Entry("imgAdd"), Surgery("S04", "Knee Arthroscopy", "1", At(11, 15), At(11, 16), primary:=False))
+        Assert.Equal("Hernia Repair", page.Value("rptBooking_ctl01_txtItemSurgery_0"))
+        Assert.Equal("Knee Arthroscopy", page.Value("rptBooking_ctl02_txtItemSurgery_1"))
     End Sub
 
     <Fact>
@@ -194,6 +203,15 @@ Public Class PageTests
         Assert.DoesNotContain("rptBooking_ctl01_txtItemSurgery_0", page.Html)
         Assert.Equal("1", page.Fields()("rptBookingDetHead$ctl01$hidRemoved"))
         page.Click("btnSave")
+        Assert.Contains("ShowError('Info','Data saved successfully')", page.Html)
+        Assert.Equal("CAN", _site.Query("SELECT TBC_STATUS FROM THEATRE_BOOKING WHERE TB_SLNO = '" & tbSlno & "'").Rows(0)(0))
+
+        ' A saved row deleted from the summary list is cancelled too.
+        page = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
+        page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(13, 9), At(13, 10)))
+        page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "1", At(13, 11), At(13, 12), primary:=False)).Click("btnSave")
+        tbSlno = page.Value("rptBooking_ctl02_hidHeadTbslno_1")
+        page.Click("rptBookingDetHead$ctl02$imgDel").Click("btnSave")
         Assert.Contains("ShowError('Info','Data saved successfully')", page.Html)
         Assert.Equal("CAN", _site.Query("SELECT TBC_STATUS FROM THEATRE_BOOKING WHERE TB_SLNO = '" & tbSlno & "'").Rows(0)(0))
     End Sub
