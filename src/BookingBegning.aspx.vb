@@ -37,12 +37,14 @@ Public Partial Class Theatre_BopkingBegining
                     & "," & IIf(IsDBNull(_dt.Rows(0).Item("PtAddress3")), "", _dt.Rows(0).Item("PtAddress3")) & "," & IIf(IsDBNull(_dt.Rows(0).Item("PtAddress4")), "", _dt.Rows(0).Item("PtAddress4"))
                     ' Drops the separators left by blank address parts, and every dot as well. For
                     ' example, "A","B","","" joins to "A,B,,", which becomes "A,B".
-                    DivAddress.InnerText = str.ToString.Replace(",,,", "").Replace(",,", "").Replace(".", "")
+                    DivAddress.InnerText = str.ToString.Replace(",,,", ",").Replace(",,", ",").Trim(","c).Replace(".", "")
                     ''Age/Gender 
                     DivAgeGender.InnerText = _dt.Rows(0).Item("PtAge") & "/" & _dt.Rows(0).Item("PtGender")
-                    ' Cleared first so an inpatient number from an earlier lookup does not stay on
-                    ' screen for an outpatient.
+                    ' Cleared first so an inpatient number, bed and room from an earlier lookup do
+                    ' not stay on screen for an outpatient.
                     DivIpNo.InnerText = ""
+                    DivBed.InnerText = ""
+                    DivRoomtype.InnerText = ""
                     ' Single quotes are doubled so an apostrophe in the ID stays inside the
                     ' DataTable filter literal.
                     Dim _rows() As DataRow = objinpat.GetInPatientList("", "", False, DateTime.MinValue, False, "", "", "", False, "").Select("[pt_no]='" + Ptno.Replace("'", "''") + "'")
@@ -59,6 +61,9 @@ Public Partial Class Theatre_BopkingBegining
                             DivRoomtype.InnerText = dt.Rows(0).Item("RTC_DESC")
                             DivDoctor.InnerText = "Dr . " + _rows(0).Item("DoctorName")
                             hidDocode.Value = _rows(0).Item("do_Code")
+                            ' An earlier outpatient lookup may have swapped these two.
+                            DivDoctor.Visible = True
+                            txtBookDoctor.Visible = False
                             txtTheatre.Focus()
                         End If
                         ''Primary Doctor 
@@ -113,7 +118,7 @@ Public Partial Class Theatre_BopkingBegining
                     txtPatid.Value = IIf(IsDBNull(_dt.Rows(0).Item("PT_NO")), "", _dt.Rows(0).Item("PT_NO"))
                     divPtName.InnerText = IIf(IsDBNull(_dt.Rows(0).Item("PTC_PTNAME")), "", _dt.Rows(0).Item("PTC_PTNAME"))
                     DivIpNo.InnerText = IIf(IsDBNull(_dt.Rows(0).Item("ip_no")), "", _dt.Rows(0).Item("ip_no"))
-                    DivAddress.InnerText = IIf(IsDBNull(_dt.Rows(0).Item("Address")), "", _dt.Rows(0).Item("Address").ToString.Replace(",,,", "").Replace(",,", "").Replace(".", ""))
+                    DivAddress.InnerText = IIf(IsDBNull(_dt.Rows(0).Item("Address")), "", _dt.Rows(0).Item("Address").ToString.Replace(",,,", ",").Replace(",,", ",").Trim(","c).Replace(".", ""))
                     ' Builds years, months, days and sex. For example, 45, 3, 12 and "M" give
                     ' "45Y, 3M, 12D/M".
                     DivAgeGender.InnerText = _dt.Rows(0).Item("PTN_YEARAGE") & "Y, " & _dt.Rows(0).Item("PTN_MONTHAGE") & "M, " & _dt.Rows(0).Item("PTN_DAYAGE") & "D/" & _dt.Rows(0).Item("PTC_SEX")
@@ -142,7 +147,7 @@ Public Partial Class Theatre_BopkingBegining
                             End If
                         End If
                     End If
-                    DivDoctor.InnerText = _dt.Rows(0).Item("doc_name")
+                    DivDoctor.InnerText = _dt.Rows(0).Item("doc_name").ToString
                     hidDocode.Value = If(Not IsDBNull(_dt.Rows(0).Item("RQ_DOCODE")), _dt.Rows(0).Item("RQ_DOCODE"), "")
                     ' When the request has no doctor code, manual entry of the booking doctor is
                     ' offered instead.
@@ -154,7 +159,7 @@ Public Partial Class Theatre_BopkingBegining
 
                 ' This check runs whether or not sAfterBook is set, so the alert is rebuilt after
                 ' booking too.
-                If _dt.Rows(0).Item("PRC_ANTICOAGMEDICATION") = "Y" Then
+                If _dt.Rows(0).Item("PRC_ANTICOAGMEDICATION").ToString = "Y" Then
                     Dim sbAnti As New StringBuilder
                     hdnAntoCoag.Value = "Y"
                     sbAnti.Append("<table style='width:100%' cellpadding='5' cellspacing='0' class='CommonTable' >")

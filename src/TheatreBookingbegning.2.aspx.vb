@@ -30,8 +30,8 @@ Partial Public Class Theatre_BopkingBegining
                     Dim ConvSTST As Date
                     Dim ConvST As Date
                     ' Both times must match "dd/MM/yyyy hh:mm tt", for example "05/03/2024 02:30
-                    ' PM". A failure throws and lands in the Catch below, so the user sees no
-                    ' message.
+                    ' PM". A failure throws and lands in the Catch below, which shows the
+                    ' generic error.
                     If _genFn.ConvertToDate(CType(rptBooking.Items(c).FindControl("txtItemScheTime"), HtmlInputText).Value.Trim.Trim, ConvST, "dd/MM/yyyy hh:mm tt") = False Then
                         Throw New System.Exception("Invalid Schedule From Time")
                     End If
@@ -99,9 +99,10 @@ Partial Public Class Theatre_BopkingBegining
             ' This runs after the loop whether or not a primary item was found.
             CType(rptBooking.Controls(0).Controls(0).FindControl("txtHeadSurgery"), HtmlInputText).Focus()
         Catch ex As Exception
-            ' Every exception, including a missing or differently typed control, is logged and
-            ' swallowed here.
+            ' Every exception, including a missing or differently typed control, is logged here
+            ' and shown as the generic error.
             _genFn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.RunScript(Me, "ShowError('Error','Error  ');", True)
         End Try
     End Sub
 

@@ -274,7 +274,7 @@ Partial Class Theatre_BopkingBegining
                         _dtlsdiag.SdnPrimary = CType(CType(dtls.Items(i).FindControl("cmbDiagLevel"), DropDownList).SelectedValue, Integer)
                         _dtlsdiag.SdnReport = CType(CType(dtls.Items(i).FindControl("cmbDiagType"), DropDownList).SelectedValue, Integer)
                         _dtlsdiag.SrCode = TryCast(rptItem.FindControl("hidItemSurCode"), HtmlInputHidden).Value.Trim
-                        _dtlsdiag.SrSlno = hidsrcslno.Value
+                        _dtlsdiag.SrSlno = .SR_SLNO
                         _dtlsdiag.UserCode = Session("UserCode")
                         _SurgerydiagList.Add(_dtlsdiag)
                     Next
@@ -491,7 +491,7 @@ Partial Class Theatre_BopkingBegining
                 _dtrow("Saved") = 0
                 _dtrow("Removed") = 0
                 _dtrow("TB_SLNO") = ""
-                _dtrow("Remarks") = DtMulSurgery.Rows(0)("Remarks")
+                _dtrow("Remarks") = _dt.Rows(0)("Remarks")
                 _dtrow("Emergency") = "N"
                 _dtrow("TBC_RESCHEDULE") = DtMulSurgery.Rows(0)("SRC_RESCHEDULE")
                 _dtrow("SR_SLNO") = DtMulSurgery.Rows(0)("SR_SLNO")

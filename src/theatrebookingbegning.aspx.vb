@@ -46,7 +46,7 @@ Partial Class Theatre_BopkingBegining
                 If Request("Frmpage") = "PendSurReq" Then
                     divPrevSurgery.Visible = True
                     btnPendingRequest.Visible = True
-                    If Not IsNothing(sSrSlno) Then
+                    If sSrSlno <> "" Then
                         LoadMutipleSurSelection(sUniSrSlno)
                         LoadHead(sSrSlno, "")
                     ElseIf Not IsNothing(sUniSrSlno) Then
@@ -284,7 +284,7 @@ Partial Class Theatre_BopkingBegining
                                                   IIf(IsDBNull(_dt.Rows(0).Item("PtAddress2")) = True, "", _dt.Rows(0).Item("PtAddress2")) & "," & _
                                                   IIf(IsDBNull(_dt.Rows(0).Item("PtAddress3")) = True, "", _dt.Rows(0).Item("PtAddress3")) & "," & _
                                                   IIf(IsDBNull(_dt.Rows(0).Item("PtAddress4")) = True, "", _dt.Rows(0).Item("PtAddress4"))
-                            DivAddress.InnerText = Address.ToString().Replace(",,,", "").Replace(",,", "").Replace(".", "")
+                            DivAddress.InnerText = Address.ToString().Replace(",,,", ",").Replace(",,", ",").Trim(","c).Replace(".", "")
 
 
                             DivAgeGender.InnerText = _dt.Rows(0).Item("PtAge") & "/" & _dt.Rows(0).Item("PtGender")
@@ -317,8 +317,10 @@ Partial Class Theatre_BopkingBegining
                                                     If (PType = "I") Then
                                                         _dt_1 = _objTheaterBLL.GetBedAndRoomDetails(_dt.Rows(0).Item("IP_NO"))
 
-                                                        DivBed.InnerText = _dt_1.Rows(0).Item("BDC_NO")
-                                                        DivRoomtype.InnerText = _dt_1.Rows(0).Item("RTC_DESC")
+                                                        If _dt_1.Rows.Count > 0 Then
+                                                            DivBed.InnerText = _dt_1.Rows(0).Item("BDC_NO")
+                                                            DivRoomtype.InnerText = _dt_1.Rows(0).Item("RTC_DESC")
+                                                        End If
                                                     End If
                                                 End If
                                             End If

@@ -118,6 +118,13 @@ Public Class PageTests
         Assert.Contains("_imgAdd]').hide()", page.Html)
         Assert.True(page.Disabled("btnSave"))
 
+        ' An inpatient booking whose admission number has no bed or room record still lists.
+        _site.Query("INSERT INTO THEATRE_BOOKING (TB_SLNO, TB_SLNOUNIQ, MH_CODE, PT_NO, PAT_TYPE, IP_NO, SR_CODE, DO_CODE, TH_CODE, OT_CODE, TBD_STARTDATE, TBD_ENDDATE, " &
+                    "DURATION, PRIORITY, EMERGENCY, RESCHEDULE, PACDONE, PRIMARYSURGERY) VALUES ('40', 'MH01-40', 'MH01', 'P0003', 'I', 'IP040', 'S04', 'D02', 'TH1', 'OT1', " &
+                    "datetime('now', 'localtime', 'start of day', '+40 days', '+9 hours'), datetime('now', 'localtime', 'start of day', '+40 days', '+10 hours'), '1', '1', 'N', 'N', 'N', 'Y')")
+        page = New Browser().Open("Tbslno=40&Pt_No=P0003")
+        Assert.Equal("Knee Arthroscopy", page.Value("rptBooking_ctl01_txtItemSurgery_0"))
+        Assert.DoesNotContain("ShowError('Error'", page.Html)
     End Sub
 
     <Fact>
