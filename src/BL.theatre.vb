@@ -6,7 +6,7 @@ Imports System.Data
 Imports System
 Imports Cylaza.Mediware.CAS.Domain
 
-Public Partial Class Theatre_BopkingBegining
+Public Partial Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
 
     Implements System.Web.SessionState.IRequiresSessionState

@@ -5,7 +5,7 @@ Imports System.Web.UI.HtmlControls
 Imports Cylaza.Mediware.CAS.Domain
 Imports Cylaza.Mediware.CAS.Core
 
-Partial Public Class Theatre_BopkingBegining
+Partial Public Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 

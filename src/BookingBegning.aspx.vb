@@ -5,7 +5,7 @@ Imports System.Web.UI.HtmlControls
 Imports Cylaza.Mediware.CAS.Core
 Imports Cylaza.Mediware.CAS.Domain
 
-Public Partial Class Theatre_BopkingBegining
+Public Partial Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
 
 #Region "Variables"

@@ -11,7 +11,7 @@ Imports Cylaza.Sysatro.CAS.Domain
 
 #End Region
 
-Partial Class Theatre_BopkingBegining
+Partial Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
     ''' <summary>
     ''' ItemCreated runs both when the list is bound and when its items are rebuilt from view state

@@ -6,7 +6,7 @@ Imports System.Web.UI.WebControls
 Imports System.IO
 Imports System.Web.UI.HtmlControls
 
-Partial Public Class Theatre_BopkingBegining
+Partial Public Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
 
     ''' <summary>

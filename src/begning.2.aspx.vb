@@ -3,7 +3,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
 
-Partial Public Class Theatre_BopkingBegining
+Partial Public Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
     Implements System.Web.SessionState.IRequiresSessionState
 

@@ -6,7 +6,7 @@ Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
 Imports System.Reflection
 
-Partial Class Theatre_BopkingBegining
+Partial Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
 
     Protected WithEvents DivRightCloseButton11 As HtmlGenericControl

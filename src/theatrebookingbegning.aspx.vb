@@ -8,7 +8,7 @@ Imports Cylaza.Mediware.CAS.Domain
 Imports Cylaza.Mediware.CAS.Core
 
 
-Partial Class Theatre_BopkingBegining
+Partial Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
     'page load
 

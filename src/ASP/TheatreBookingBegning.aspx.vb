@@ -11,7 +11,7 @@ Imports System.Web.Script.Serialization
 Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Partial Public Class theatre_theatrebookingbegning_aspx
-    Inherits Global.Theatre_BopkingBegining
+    Inherits Global.Theatre_TheatreBookingBegning
 
     ''' <summary>
     ''' Shared across every instance of this page type, not per request.

@@ -4,7 +4,7 @@ Imports CylazaFx40.Sysatro.CAS.Domain
 
 Namespace ASP
 Partial Public Class theatre_theatrebookingbegning_aspx
-    Inherits Global.Theatre_BopkingBegining
+    Inherits Global.Theatre_TheatreBookingBegning
 
     ''' <summary>
     ''' Builds one repeater item for each data row. Children render in the order they are added, so

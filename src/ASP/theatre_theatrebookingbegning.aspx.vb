@@ -5,7 +5,7 @@ Imports System.Web.UI.HtmlControls
 
 Namespace ASP
 Partial Public Class theatre_theatrebookingbegning_aspx
-    Inherits Global.Theatre_BopkingBegining
+    Inherits Global.Theatre_TheatreBookingBegning
 
     ''' <summary>
     ''' Value and Text are equal, so the posted priority is the same number the user sees.

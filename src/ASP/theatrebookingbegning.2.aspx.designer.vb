@@ -3,7 +3,7 @@ Option Explicit On
 
 Namespace ASP
 Partial Public Class theatre_theatrebookingbegning_aspx
-    Inherits Global.Theatre_BopkingBegining
+    Inherits Global.Theatre_TheatreBookingBegning
 
     '''<summary>
     '''__BuildControl__control96 control.

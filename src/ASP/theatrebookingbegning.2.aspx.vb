@@ -1,6 +1,6 @@
 Namespace ASP
     Partial Public Class theatre_theatrebookingbegning_aspx
-        Inherits Global.Theatre_BopkingBegining
+        Inherits Global.Theatre_TheatreBookingBegning
 
         Public Sub __DataBind__control180(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim Container As System.Web.UI.WebControls.RepeaterItem

@@ -12,7 +12,7 @@ Imports System.Web.UI.WebControls.WebParts
 
 Namespace ASP
 Partial Public Class theatre_theatrebookingbegning_aspx
-    Inherits Global.Theatre_BopkingBegining
+    Inherits Global.Theatre_TheatreBookingBegning
 
     Private Function __BuildControl__control116() As System.Web.UI.HtmlControls.HtmlTextArea
         Dim ctrl As New System.Web.UI.HtmlControls.HtmlTextArea

@@ -7,7 +7,7 @@ Imports System.Web.UI.WebControls
 
 Namespace ASP
 Partial Public Class theatre_theatrebookingbegning_aspx
-    Inherits Global.Theatre_BopkingBegining
+    Inherits Global.Theatre_TheatreBookingBegning
 
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control145(ByVal __ctrl As Control)

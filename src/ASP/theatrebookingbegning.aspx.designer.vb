@@ -6,7 +6,7 @@ Imports System.Web.UI.WebControls
 
 Namespace ASP
 Partial Public Class theatre_theatrebookingbegning_aspx
-    Inherits Global.Theatre_BopkingBegining
+    Inherits Global.Theatre_TheatreBookingBegning
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Private Function __BuildControl__control64() As HtmlInputHidden
