@@ -147,7 +147,7 @@ Public Partial Class Theatre_TheatreBookingBegning
                     End If
 
                     'Theater Backtime checinking 
-                    Dim dtDefound As New DataTable
+                    Dim dtDefound As DataTable
                     ' The back-dating window, in days, is read from DefaultOutlet for the
                     ' session's HoCode.
                     dtDefound = New TheaterBLL().DefaultOutlet(Session("HoCode"))
@@ -182,7 +182,7 @@ Public Partial Class Theatre_TheatreBookingBegning
 
                     ' Only a start later than the end is rejected. Equal start and end times pass,
                     ' and the duration field is never compared against the two times.
-                    If CDate(SchethTartig) > CDate(SchethEndTartig) Then
+                    If SchethTartig > SchethEndTartig Then
                         _genFn.RunScript(Me, "ShowError('Warning','Approx. end time should be greater than start date');", True)
                         CType(rptBooking.Controls(0).Controls(0).FindControl("txtSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                         Exit Sub
@@ -194,7 +194,6 @@ Public Partial Class Theatre_TheatreBookingBegning
                         ' The vacancy check runs only for a primary surgery that has no TB_SLNO
                         ' yet. GetTheaterVecantDetails signals a clash by returning a String,
                         ' which is shown as the warning. Any other result lets the add go on.
-                        objValueHead = New Object
                         objValueHead = objTheaterBLL.GetTheaterVecantDetails(hidThTable.Value.Trim, SchethTartig, SchethEndTartig, CType(rptBooking.Controls(0).Controls(0).FindControl("hdnHeadUniqSlno"), System.Web.UI.HtmlControls.HtmlInputHidden).Value, Me.txtPatid.Value.Trim)
 
                         If TypeOf objValueHead Is String Then
@@ -235,11 +234,11 @@ Public Partial Class Theatre_TheatreBookingBegning
                             ' surgery and only when no row is being edited (hidSlno is empty).
                             ' Rows flagged as removed take no part. A new span that starts
                             ' before a listed row and ends in or after it overlaps at its end.
-                            If CDate(SchethTartig) >= CDate(chilSurTime) And CDate(SchethTartig) <= CDate(chiEndTime) Then
+                            If SchethTartig >= chilSurTime And SchethTartig <= chiEndTime Then
                                 _genFn.RunScript(Me, "ShowError('Warning','Schedule start time overlapped with another date');", False)
                                 CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                                 Exit Sub
-                            ElseIf CDate(SchethEndTartig) >= CDate(chilSurTime) And CDate(SchethTartig) <= CDate(chiEndTime) Then
+                            ElseIf SchethEndTartig >= chilSurTime And SchethTartig <= chiEndTime Then
                                 _genFn.RunScript(Me, "ShowError('Warning','Approximate schedule end time overlapped with another date');", False)
                                 CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                                 Exit Sub
@@ -404,7 +403,7 @@ Public Partial Class Theatre_TheatreBookingBegning
 
                     Dim dtEquip As New DataTable
                     Dim drEquip As DataRow
-                    Dim rptEquipment As New Repeater
+                    Dim rptEquipment As Repeater
                     rptEquipment = e.Item.FindControl("rptEquipmentHead")
 
                     ' Unlike the table in AddEquipment, this one has no ItemSlno column, so the
@@ -447,7 +446,6 @@ Public Partial Class Theatre_TheatreBookingBegning
                             If Val(CType(.Items(i).FindControl("hidItemSlno"), System.Web.UI.HtmlControls.HtmlInputHidden).Value) = EQItemSlno Then
 
                                 Dim rptEquipmentBooking As Repeater
-                                rptEquipmentBooking = New Repeater
                                 rptEquipmentBooking = CType(.Items(i).FindControl("rptEquipment"), Repeater)
                                 rptEquipmentBooking.DataSource = dtEquip
                                 rptEquipmentBooking.DataBind()
@@ -582,7 +580,7 @@ Public Partial Class Theatre_TheatreBookingBegning
                                     Dim SchethTartig As DateTime
                                     Dim SchethEndTartig As DateTime
 
-                                    If Not _genFn.ConvertToDate(CType(rptBooking.Items(i).FindControl("txtItemScheTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim.Trim, SchethTartig, "dd/MM/yyyy hh:mm tt") Then
+                                    If Not _genFn.ConvertToDate(CType(rptBooking.Items(i).FindControl("txtItemScheTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, SchethTartig, "dd/MM/yyyy hh:mm tt") Then
                                         Throw New Exception("Invalid Schedule From Time")
                                     End If
 
@@ -643,7 +641,7 @@ Public Partial Class Theatre_TheatreBookingBegning
                 Case "AddEquipment"
                     Dim dtEquip As New DataTable
                     Dim drEquip As DataRow
-                    Dim rptEquipment As New Repeater
+                    Dim rptEquipment As Repeater
 
                     rptEquipment = e.Item.FindControl("rptEquipmentHead")
 

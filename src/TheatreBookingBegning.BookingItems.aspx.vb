@@ -20,7 +20,7 @@ Partial Class Theatre_TheatreBookingBegning
     ''' miss postbacks that do not rebind.
     ''' </summary>
     Protected Sub rptBooking_ItemCreated(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.RepeaterItemEventArgs) Handles rptBooking.ItemCreated
-        Dim rptEquipmentHead As Repeater = New Repeater
+        Dim rptEquipmentHead As Repeater
         rptEquipmentHead = DirectCast(e.Item.FindControl("rptEquipmentHead"), Repeater)
         If (Not rptEquipmentHead Is Nothing) Then
             AddHandler rptEquipmentHead.ItemCommand, AddressOf rptEquipmentHead_ItemCommand
@@ -34,8 +34,7 @@ Partial Class Theatre_TheatreBookingBegning
         Dim dtEquipment As DataTable = New DataTable
         Dim updatedEq As DataRow
         Dim i As Integer
-        Dim objclsGenFxn As New GenFunction
-        Dim rptEquipmentHead As Repeater = New Repeater
+        Dim rptEquipmentHead As Repeater
         rptEquipmentHead = CType(source, Repeater)
         dtEquipment.Columns.Add("EQ_NAME")
         dtEquipment.Columns.Add("EQ_CODE")
@@ -72,7 +71,7 @@ Partial Class Theatre_TheatreBookingBegning
         End If
 
         If e.Item.ItemType = ListItemType.Header Then
-            Dim repEq As Repeater = New Repeater
+            Dim repEq As Repeater
             repEq = CType(e.Item.FindControl("rptEquipmentHead"), Repeater)
             If Not IsNothing(repEq) Then
                 ' The header equipment list starts empty each time the booking list is bound.
@@ -91,7 +90,7 @@ Partial Class Theatre_TheatreBookingBegning
             Dim strSrCode As String = CType(e.Item.FindControl("hidItemSurCode"), HtmlControls.HtmlInputHidden).Value
             Dim itemSlNo As String = CType(e.Item.FindControl("HidSrslno"), HtmlControls.HtmlInputHidden).Value
             Dim iTbSlNo As String = CType(e.Item.FindControl("hidHeadTbslno"), HtmlControls.HtmlInputHidden).Value
-            Dim rptEquipment As Repeater = New Repeater
+            Dim rptEquipment As Repeater
             rptEquipment = CType(e.Item.FindControl("rptEquipment"), Repeater)
             If Not IsNothing(rptEquipment) Then
                 Dim objTheaterBLL As TheaterBLL = New TheaterBLL()
@@ -104,7 +103,7 @@ Partial Class Theatre_TheatreBookingBegning
                 End If
             End If
 
-            Dim rptDiagnosis As Repeater = New Repeater
+            Dim rptDiagnosis As Repeater
             rptDiagnosis = CType(e.Item.FindControl("RptDiagnosis"), Repeater)
             Dim dtDignosis As DataTable = New DataTable
             dtDignosis.Columns.Add("DiagnosisName")
@@ -164,7 +163,6 @@ Partial Class Theatre_TheatreBookingBegning
                 ' The session table can hold diagnoses for every line, so only rows for this
                 ' line's surgery code are kept.
                 If (dtDignosis.Rows.Count > 0) Then
-                    Dim ItemSurCode As String = CType(e.Item.FindControl("hidItemSurCode"), HtmlControls.HtmlInputHidden).Value
                     Dim foundItemRows() As System.Data.DataRow
                     ' Single quotes are doubled for the DataTable filter expression. For example,
                     ' a code AB'1 becomes the filter [SRCODE]='AB''1'.
@@ -185,7 +183,7 @@ Partial Class Theatre_TheatreBookingBegning
                 rptDiagnosis.DataSource = dtDignosis
                 rptDiagnosis.DataBind()
                 With rptDiagnosis
-                    Dim DiagLevel, diagType As Integer
+                    Dim DiagLevel As Integer
                     ' Rows are matched to repeater items by index, which relies on both following
                     ' the same order. Each level and type value must exist in its dropdown, or
                     ' setting SelectedValue throws.
@@ -197,8 +195,5 @@ Partial Class Theatre_TheatreBookingBegning
             End If
         End If
 
-
-        If e.Item.ItemType = ListItemType.Header Then
-        End If
     End Sub
 End Class

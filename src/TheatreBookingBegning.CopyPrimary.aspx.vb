@@ -32,7 +32,7 @@ Partial Public Class Theatre_TheatreBookingBegning
                     ' Both times must match "dd/MM/yyyy hh:mm tt", for example "05/03/2024 02:30
                     ' PM". A failure throws and lands in the Catch below, which shows the
                     ' generic error.
-                    If _genFn.ConvertToDate(CType(rptBooking.Items(c).FindControl("txtItemScheTime"), HtmlInputText).Value.Trim.Trim, ConvST, "dd/MM/yyyy hh:mm tt") = False Then
+                    If _genFn.ConvertToDate(CType(rptBooking.Items(c).FindControl("txtItemScheTime"), HtmlInputText).Value.Trim, ConvST, "dd/MM/yyyy hh:mm tt") = False Then
                         Throw New System.Exception("Invalid Schedule From Time")
                     End If
                     If _genFn.ConvertToDate(CType(rptBooking.Items(c).FindControl("txtItemSchedEndTime"), HtmlInputText).Value.Trim, ConvSTST, "dd/MM/yyyy hh:mm tt") = False Then
@@ -70,9 +70,9 @@ Partial Public Class Theatre_TheatreBookingBegning
                     hidTheatreCode.Value = CType(rptBooking.Items(c).FindControl("hdnTheaterCode"), HtmlInputHidden).Value
                     txtThTable.Value = CType(rptBooking.Items(c).FindControl("hdnTable"), HtmlInputHidden).Value
                     hidThTable.Value = CType(rptBooking.Items(c).FindControl("hdnTableCode"), HtmlInputHidden).Value
-                    Dim rptEquipHead As New System.Web.UI.WebControls.Repeater
+                    Dim rptEquipHead As System.Web.UI.WebControls.Repeater
                     rptEquipHead = CType(rptitem.FindControl("rptEquipmentHead"), System.Web.UI.WebControls.Repeater)
-                    Dim rptEquip As New System.Web.UI.WebControls.Repeater
+                    Dim rptEquip As System.Web.UI.WebControls.Repeater
                     rptEquip = CType(rptBooking.Items(c).FindControl("rptEquipment"), System.Web.UI.WebControls.Repeater)
                     ' The entry row's equipment list is rebuilt from the primary item's equipment.
                     ' If that item has no equipment, an empty table is bound and the list is

@@ -19,8 +19,6 @@ Public Partial Class Theatre_TheatreBookingBegning
     Sub LoadPatient(Optional ByVal Ptno As String = "")
         ' Save is re-enabled on every call and disabled again only when the ID matches no patient.
         btnSave.Disabled = False
-        Dim newDataTable1 As New DataTable
-        Dim _dtPatComm As New DataTable
         Dim objinpat As New InPatientBLL
         Try
             If Ptno.Trim.Length > 0 Then
@@ -53,7 +51,7 @@ Public Partial Class Theatre_TheatreBookingBegning
                         ' bed and room lookup below is skipped.
                         DivIpNo.InnerText = _rows(0).Item("IP_NO").ToString
                         If Not IsDBNull(_rows(0).Item("IP_NO")) Then
-                            Dim dt As New DataTable
+                            Dim dt As DataTable
                             dt = _TheaterBLL.GetBedAndRoomDetails(_rows(0).Item("IP_NO"))
                             ' An empty bed and room result throws here and is handled by the
                             ' Catch, which shows the generic load error.
@@ -68,7 +66,7 @@ Public Partial Class Theatre_TheatreBookingBegning
                         End If
                         ''Primary Doctor 
                         If Not IsDBNull(_rows(0).Item("IP_NO")) Then
-                            Dim dt As New DataTable
+                            Dim dt As DataTable
                             dt = _TheaterBLL.GetBedAndRoomDetails(_rows(0).Item("IP_NO"))
                             DivBed.InnerText = dt.Rows(0).Item("BDC_NO")
                             DivRoomtype.InnerText = dt.Rows(0).Item("RTC_DESC")
@@ -106,7 +104,7 @@ Public Partial Class Theatre_TheatreBookingBegning
     ''' </summary>
     Private Sub LoadHead(ByVal SrSlno As String, Optional ByVal sAfterBook As String = "")
         Try
-            Dim _dt As New DataTable
+            Dim _dt As DataTable
             Dim theatBll As New TheaterBLL
             Dim sCriteria As String = ""
             ' Quotes are doubled so the request number stays inside the SQL string literal.
@@ -129,7 +127,7 @@ Public Partial Class Theatre_TheatreBookingBegning
                     ' "N" means the patient is not admitted. In that case visit keys are looked up
                     ' instead of bed and room.
                     If ipNo <> "N" Then
-                        Dim dt As New DataTable
+                        Dim dt As DataTable
                         dt = theatBll.GetBedAndRoomDetails(ipNo)
                         DivBed.InnerText = dt.Rows(0).Item("BDC_NO")
                         DivRoomtype.InnerText = dt.Rows(0).Item("RTC_DESC")

@@ -39,7 +39,6 @@ Partial Public Class Theatre_TheatreBookingBegning
     Protected Sub btnOk_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOk.ServerClick
         Dim dr As DataRow
         Dim dtTempDt As DataTable
-        Dim objCaell As New TheaterBLL()
         Dim i As Integer
         Dim rptItem As RepeaterItem
         Dim dtStartTime, dtEndTime As Date
@@ -138,7 +137,7 @@ Partial Public Class Theatre_TheatreBookingBegning
                     dr("PacDone") = "N"
                     dr("SurgeryFreeText") = CType(rptItem.FindControl("hidurgeryFreeText"), HtmlInputHidden).Value
                     dr("tbSlnoUniq") = ""
-                    dr("PrimarySurgery") = CType(rptItem.FindControl("hidPrimarySurgery"), HtmlInputHidden).value
+                    dr("PrimarySurgery") = CType(rptItem.FindControl("hidPrimarySurgery"), HtmlInputHidden).Value
                     dtTempDt.Rows.Add(dr)
                     dtTempDt.AcceptChanges()
                     i = i + 1
@@ -205,7 +204,6 @@ Partial Public Class Theatre_TheatreBookingBegning
 
         Dim dr As DataRow
         Dim dtTempDt As New DataTable
-        Dim objCaell As New TheaterBLL()
         Dim i As Integer
         Dim c, s As String
         Dim j As Integer
@@ -300,7 +298,7 @@ Partial Public Class Theatre_TheatreBookingBegning
                                 dr("OtherDiagnosis") = CType(.Items(i).FindControl("txtItemOtherDiagnosis"), HtmlTextArea).Value
                                 dr("SurgeryFreeText") = CType(.Items(i).FindControl("txtItemSurgeryFreeText"), HtmlTextArea).Value
                                 dr("tbSlnoUniq") = CType(.Items(i).FindControl("hdnItemUniqSlno"), HtmlInputHidden).Value
-                                dr("PrimarySurgery") = CType(.Items(i).FindControl("hdnItemPrimary"), HtmlInputHidden).value
+                                dr("PrimarySurgery") = CType(.Items(i).FindControl("hdnItemPrimary"), HtmlInputHidden).Value
                                 dr("An_Code") = CType(.Items(i).FindControl("hidItemAnsType"), HtmlInputHidden).Value
                                 dr("Anc_Desc") = CType(.Items(i).FindControl("txtItemAnsType"), HtmlInputText).Value
                                 dr("TB_SLNO") = CType(.Items(i).FindControl("hidHeadTbslno"), HtmlInputHidden).Value
@@ -373,7 +371,7 @@ Partial Public Class Theatre_TheatreBookingBegning
                                 ' A start or end time that does not parse stops the copy. Header
                                 ' fields set before this point keep their new values, and the
                                 ' Catch below shows the generic error.
-                                If Me._genFn.ConvertToDate(CType(.Items(j).FindControl("txtItemScheTime"), HtmlInputText).Value.Trim.Trim, dtStartTime, "dd/MM/yyyy hh:mm tt") = False Then
+                                If Me._genFn.ConvertToDate(CType(.Items(j).FindControl("txtItemScheTime"), HtmlInputText).Value.Trim, dtStartTime, "dd/MM/yyyy hh:mm tt") = False Then
                                     Throw New Exception("Invalid Schedule From Time")
                                 End If
                                 If Me._genFn.ConvertToDate(CType(.Items(j).FindControl("txtItemSchedEndTime"), HtmlInputText).Value.Trim, dtEndTime, "dd/MM/yyyy hh:mm tt") = False Then
@@ -431,10 +429,8 @@ Partial Public Class Theatre_TheatreBookingBegning
                                 DirectCast(Me.rptBooking.Controls(0).Controls(0).FindControl("hdnSurgeryStatus"), HtmlInputHidden).Value = CType(.Items(j).FindControl("hdnStatus"), HtmlInputHidden).Value
 
 
-                                rptEquip = New Repeater
                                 rptEquip = DirectCast(Me.rptBooking.Controls(0).Controls(0).FindControl("rptEquipmentHead"), Repeater)
 
-                                itm = New Repeater
                                 itm = DirectCast(Me.rptBooking.Items(j).FindControl("rptEquipment"), Repeater)
                                 ' The item's equipment is copied from its nested repeater into the
                                 ' header's, and each row is tagged with the edited item's

@@ -36,7 +36,7 @@ Partial Class Theatre_TheatreBookingBegning
             Dim _obPend As New PendingSurreqDTO
 
             ' The patient details must be shown before any other check runs.
-            If Trim(divPtNo.InnerText.Trim) = "" Then
+            If divPtNo.InnerText.Trim = "" Then
                 _genFn.RunScript(Me, "ShowError('Warning','Please enter a valid patient ID');", True)
                 txtPatid.Focus()
 
@@ -182,7 +182,7 @@ Partial Class Theatre_TheatreBookingBegning
                     Exit Sub
 
                 End If
-                Dim dtls As New Repeater
+                Dim dtls As Repeater
                 Dim dtlobj As New TheaterBookDTO
                 Dim _SurgerydiagList As New List(Of SurgeryDignosisDTO)
                 With dtlobj
@@ -282,7 +282,7 @@ Partial Class Theatre_TheatreBookingBegning
 
 
                     Dim _EquipList As New List(Of ResourcesAssignmentDto)
-                    Dim rptEquipment As New Repeater
+                    Dim rptEquipment As Repeater
 
                     rptEquipment = TryCast(rptItem.FindControl("rptEquipment"), Repeater)
 
@@ -326,8 +326,6 @@ Partial Class Theatre_TheatreBookingBegning
                 Exit Sub
             End If
 
-
-            Dim flagRslt As Boolean = False
             ' A Nothing result means the save failed. On success, the returned list replaces _lst,
             ' and its TBSLNO values are used to reload the saved bookings.
             _lst = objTheaterBLL.SaveTheaterBooking(_lst, _obPend)
@@ -359,7 +357,6 @@ Partial Class Theatre_TheatreBookingBegning
                 ' trimmed below. For example, A1 and B'2 give 'A1','B''2'.
                 tbslnos = tbslnos & "'" & Replace(x.TBSLNO, "'", "''") & "',"
             Next
-            _dt = New DataTable
             _dt = _TheaterBLL.GetBookingDetailsWithTbslno(tbslnos.TrimEnd(","c), Session("HoCode"), "", "", "")
             ' Both repeaters are bound to the same table so the rows and the header show the saved
             ' details.
@@ -386,11 +383,11 @@ Partial Class Theatre_TheatreBookingBegning
     ''' </summary>
     Private Sub LoadMutipleSurSelection(uniqSrSlno As String)
         Dim _TheaterBLL As New TheaterBLL
-        Dim DtMulSurgery As New DataTable
+        Dim DtMulSurgery As DataTable
         Try
             DtMulSurgery = _TheaterBLL.GetSurgeryDetailsFromPendingList(uniqSrSlno)
 
-            Dim _dt As New DataTable
+            Dim _dt As DataTable
 
             ' Copy lets the extra columns be added without altering DtMulSurgery, whose row count
             ' decides the branch below.

@@ -22,7 +22,7 @@ Partial Class Theatre_TheatreBookingBegning
                 btnPendingRequest.Visible = False
                 divPrevSurgery.Visible = False
 
-                Dim _dtDefaultOutlet As New DataTable
+                Dim _dtDefaultOutlet As DataTable
                 _dtDefaultOutlet = New TheaterBLL().DefaultOutlet(Session("HoCode"))
                 Dim BlockDays As Integer = 0
                 If _dtDefaultOutlet.Rows.Count > 0 Then
@@ -103,7 +103,6 @@ Partial Class Theatre_TheatreBookingBegning
                             _genFn.ConvertToDate(Request("time").Trim(), FrmHrs, "dd/MM/yyyy hh:mm tt")
                         End If
                         _dt.Clear()
-                        _dt = New DataTable
                         _dt = _TheaterBLL.GetSurgeryPendingRequesition(" and SR_SLNO ='" & sSrSlno.Trim().Replace("'", "''") & "' ")
 
                         hidsrcslno.Value = sSrSlno
@@ -210,12 +209,7 @@ Partial Class Theatre_TheatreBookingBegning
                     rptBookingDetHead.DataBind()
                     If IsNothing(Request("time")) = False Then
                         If Request("time").Trim().Length > 0 Then
-                            Dim Shtime As String
                             With rptBooking.Controls(0).Controls(0)
-
-                                Shtime = (Request("time")).Trim()
-
-
                                 CType(.FindControl("txtShFrmTime"), HtmlInputText).Value = (Request("time")).Trim()
 
                             End With
@@ -224,7 +218,7 @@ Partial Class Theatre_TheatreBookingBegning
                     If Request("Cmodule") = "WE" Or Request("Cmodule") = "WI" Then
                         divTitle.Visible = True
                         DivRightCloseButton11.Visible = False
-                        Dim _dt As New DataTable
+                        Dim _dt As DataTable
                         Dim _objRefBll As New ObservationNotesBLL
                         _dt = _objRefBll.GetDoctorList(Request("DoCode"))
                         If _dt.Rows.Count > 0 Then
@@ -289,7 +283,6 @@ Partial Class Theatre_TheatreBookingBegning
 
                             DivAgeGender.InnerText = _dt.Rows(0).Item("PtAge") & "/" & _dt.Rows(0).Item("PtGender")
 
-                            _dt = New DataTable
                             _dt = _objTheaterBLL.GetBookingDetailsWithTbslno("'" & Replace(sTBSLNo, "'", "''") & "'", Session("HoCode"), "", "", "")
                             If _dt.Rows.Count > 0 Then
                                 If IsDBNull(_dt.Rows(0).Item("DO_CODE")) = False Then
@@ -370,8 +363,6 @@ Partial Class Theatre_TheatreBookingBegning
                     _genFn.RunScript(Me, "$('#SummaryDiv').css('margin-top','30px');", True)
                 End If
             Catch ex As Exception
-                Dim _genFunction As New GenFunction
-
                 _genFn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , " & "Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
                 _genFn.RunScript(Me, "ShowError('Error','Error');", True)
             End Try
