@@ -132,49 +132,49 @@ Public Partial Class Theatre_TheatreBookingBegning
 
                     Dim objValueHead As Object
 
-                    Dim SchethTartig As DateTime
-                    Dim SchethEndTartig As DateTime
+                    Dim schStartTime As DateTime
+                    Dim schEndTime As DateTime
 
                     ' A time that does not fit "dd/MM/yyyy hh:mm tt" throws here instead of
                     ' showing a warning. The user then sees only the generic error from the Catch
                     ' block.
-                    If Not _genFn.ConvertToDate(CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, SchethTartig, "dd/MM/yyyy hh:mm tt") Then
+                    If Not _genFn.ConvertToDate(CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, schStartTime, "dd/MM/yyyy hh:mm tt") Then
                         Throw New Exception("Invalid Schedule From Time")
                     End If
 
-                    If Not _genFn.ConvertToDate(CType(rptBooking.Controls(0).Controls(0).FindControl("txtSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, SchethEndTartig, "dd/MM/yyyy hh:mm tt") Then
+                    If Not _genFn.ConvertToDate(CType(rptBooking.Controls(0).Controls(0).FindControl("txtSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, schEndTime, "dd/MM/yyyy hh:mm tt") Then
                         Throw New Exception("Invalid Schedule End Time")
                     End If
 
                     'Theater Backtime checinking 
-                    Dim dtDefound As DataTable
+                    Dim dtDefaultOutlet As DataTable
                     ' The back-dating window, in days, is read from DefaultOutlet for the
                     ' session's HoCode.
-                    dtDefound = New TheaterBLL().DefaultOutlet(Session("HoCode"))
+                    dtDefaultOutlet = New TheaterBLL().DefaultOutlet(Session("HoCode"))
 
                     Dim iNoOfDays As Integer = 0
-                    If dtDefound.Rows.Count > 0 Then
-                        If Not IsDBNull(dtDefound.Rows(0)("MHN_THEATEDITBLOCKDAYS")) Then
+                    If dtDefaultOutlet.Rows.Count > 0 Then
+                        If Not IsDBNull(dtDefaultOutlet.Rows(0)("MHN_THEATEDITBLOCKDAYS")) Then
                             ' The text is converted to Integer implicitly. A non-numeric value
                             ' raises an exception and ends in the generic error of the Catch
                             ' block.
-                            iNoOfDays = Trim(dtDefound.Rows(0)("MHN_THEATEDITBLOCKDAYS").ToString)
+                            iNoOfDays = Trim(dtDefaultOutlet.Rows(0)("MHN_THEATEDITBLOCKDAYS").ToString)
                         End If
                     End If
                     ' Only the date parts are compared, so the time of day never matters here.
                     ' With MHN_THEATEDITBLOCKDAYS at 2, a start two days back compares as 0 and
                     ' passes, while three days back gives -1 and is rejected. With no row or a
                     ' null value the window is 0, so nothing before today passes.
-                    Dim strFutureFrom As Integer = SchethTartig.Date.CompareTo(System.DateTime.Now.AddDays(iNoOfDays * -1).Date)
-                    Dim strFutureEnd As Integer = SchethEndTartig.Date.CompareTo(System.DateTime.Now.AddDays(iNoOfDays * -1).Date)
+                    Dim iFutureFrom As Integer = schStartTime.Date.CompareTo(System.DateTime.Now.AddDays(iNoOfDays * -1).Date)
+                    Dim iFutureEnd As Integer = schEndTime.Date.CompareTo(System.DateTime.Now.AddDays(iNoOfDays * -1).Date)
 
-                    If strFutureFrom < 0 Then
+                    If iFutureFrom < 0 Then
                         _genFn.RunScript(Me, "ShowError('Warning','Schedule time should be greater than parameter back time');", True)
                         CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                         Exit Sub
                     End If
 
-                    If strFutureEnd < 0 Then
+                    If iFutureEnd < 0 Then
                         _genFn.RunScript(Me, "ShowError('Warning','Schedule approx. end time should be greater than parameter back time');", True)
                         CType(rptBooking.Controls(0).Controls(0).FindControl("txtSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                         Exit Sub
@@ -182,7 +182,7 @@ Public Partial Class Theatre_TheatreBookingBegning
 
                     ' Only a start later than the end is rejected. Equal start and end times pass,
                     ' and the duration field is never compared against the two times.
-                    If SchethTartig > SchethEndTartig Then
+                    If schStartTime > schEndTime Then
                         _genFn.RunScript(Me, "ShowError('Warning','Approx. end time should be greater than start date');", True)
                         CType(rptBooking.Controls(0).Controls(0).FindControl("txtSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                         Exit Sub
@@ -194,7 +194,7 @@ Public Partial Class Theatre_TheatreBookingBegning
                         ' The vacancy check runs only for a primary surgery that has no TB_SLNO
                         ' yet. GetTheaterVecantDetails signals a clash by returning a String,
                         ' which is shown as the warning. Any other result lets the add go on.
-                        objValueHead = objTheaterBLL.GetTheaterVecantDetails(hidThTable.Value.Trim, SchethTartig, SchethEndTartig, CType(rptBooking.Controls(0).Controls(0).FindControl("hdnHeadUniqSlno"), System.Web.UI.HtmlControls.HtmlInputHidden).Value, Me.txtPatid.Value.Trim)
+                        objValueHead = objTheaterBLL.GetTheaterVecantDetails(hidThTable.Value.Trim, schStartTime, schEndTime, CType(rptBooking.Controls(0).Controls(0).FindControl("hdnHeadUniqSlno"), System.Web.UI.HtmlControls.HtmlInputHidden).Value, Me.txtPatid.Value.Trim)
 
                         If TypeOf objValueHead Is String Then
                             _genFn.RunScript(Me, "ShowError('Warning','" & objValueHead & "');", True)
@@ -234,11 +234,11 @@ Public Partial Class Theatre_TheatreBookingBegning
                             ' surgery and only when no row is being edited (hidSlno is empty).
                             ' Rows flagged as removed take no part. A new span that starts
                             ' before a listed row and ends in or after it overlaps at its end.
-                            If SchethTartig >= chilSurTime And SchethTartig <= chiEndTime Then
+                            If schStartTime >= chilSurTime And schStartTime <= chiEndTime Then
                                 _genFn.RunScript(Me, "ShowError('Warning','Schedule start time overlapped with another date');", False)
                                 CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                                 Exit Sub
-                            ElseIf SchethEndTartig >= chilSurTime And SchethTartig <= chiEndTime Then
+                            ElseIf schEndTime >= chilSurTime And schStartTime <= chiEndTime Then
                                 _genFn.RunScript(Me, "ShowError('Warning','Approximate schedule end time overlapped with another date');", False)
                                 CType(rptBooking.Controls(0).Controls(0).FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Focus()
                                 Exit Sub
@@ -327,8 +327,8 @@ Public Partial Class Theatre_TheatreBookingBegning
                     ' The header times are stored in the same pattern that AddRow and EditItem use
                     ' for parsing. Changing the pattern in one place means changing it in all of
                     ' them.
-                    drSurgery("ScheStrTime") = New GenFunction().GetDateString(SchethTartig, "dd/MM/yyyy hh:mm tt")
-                    drSurgery("ScheEndTime") = New GenFunction().GetDateString(SchethEndTartig, "dd/MM/yyyy hh:mm tt")
+                    drSurgery("ScheStrTime") = New GenFunction().GetDateString(schStartTime, "dd/MM/yyyy hh:mm tt")
+                    drSurgery("ScheEndTime") = New GenFunction().GetDateString(schEndTime, "dd/MM/yyyy hh:mm tt")
                     drSurgery("ICDCode") = CType(thControl.FindControl("txtICDCode"), System.Web.UI.HtmlControls.HtmlInputText).Value
                     drSurgery("ICDCodeHi") = CType(thControl.FindControl("hidICD"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
                     drSurgery("Diagnosis") = CType(thControl.FindControl("txtDiagnosis"), System.Web.UI.HtmlControls.HtmlInputText).Value
@@ -472,20 +472,20 @@ Public Partial Class Theatre_TheatreBookingBegning
                                               "$('#DivRightCloseButton11').hide();", True)
                     End If
 
-                    Dim queryStr As String
-                    Dim querStrslno As String
+                    Dim sSaved As String
+                    Dim sItemSlno As String
                     With rptBooking
                         dtSurgery.Clear()
                         For i As Integer = 0 To rptBooking.Items.Count - 1
-                            querStrslno = CType(.Items(i).FindControl("hidItemSlno"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
-                            queryStr = CType(.Items(i).FindControl("hidSaved"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
+                            sItemSlno = CType(.Items(i).FindControl("hidItemSlno"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
+                            sSaved = CType(.Items(i).FindControl("hidSaved"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
                             ' A row is kept if it is not the one being deleted, or if it has
                             ' already been saved. An unsaved row is dropped outright, while a
                             ' saved one stays in the list flagged Removed=1. For example, with
                             ' rows 1, 2 and 3, deleting 2 leaves 1 and 3 if row 2 was never saved,
                             ' and leaves all three with row 2 flagged Removed=1 if it was saved.
-                            If e.CommandArgument <> querStrslno Or _
-                               queryStr = 1 Then
+                            If e.CommandArgument <> sItemSlno Or _
+                               sSaved = 1 Then
 
                                 drSurgery = dtSurgery.NewRow
                                 drSurgery("SurgCode") = CType(.Items(i).FindControl("hidItemSurCode"), System.Web.UI.HtmlControls.HtmlInputHidden).Value
@@ -577,22 +577,22 @@ Public Partial Class Theatre_TheatreBookingBegning
                                     CType(.FindControl("txtHeadSurgery"), System.Web.UI.HtmlControls.HtmlInputText).Value = CType(rptBooking.Items(i).FindControl("txtItemSurgery"), System.Web.UI.HtmlControls.HtmlInputText).Value
                                     CType(.FindControl("txtDuration"), System.Web.UI.HtmlControls.HtmlInputText).Value = CType(rptBooking.Items(i).FindControl("txtItemDuration"), System.Web.UI.HtmlControls.HtmlInputText).Value
 
-                                    Dim SchethTartig As DateTime
-                                    Dim SchethEndTartig As DateTime
+                                    Dim schStartTime As DateTime
+                                    Dim schEndTime As DateTime
 
-                                    If Not _genFn.ConvertToDate(CType(rptBooking.Items(i).FindControl("txtItemScheTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, SchethTartig, "dd/MM/yyyy hh:mm tt") Then
+                                    If Not _genFn.ConvertToDate(CType(rptBooking.Items(i).FindControl("txtItemScheTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, schStartTime, "dd/MM/yyyy hh:mm tt") Then
                                         Throw New Exception("Invalid Schedule From Time")
                                     End If
 
-                                    If Not _genFn.ConvertToDate(CType(rptBooking.Items(i).FindControl("txtItemSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, SchethEndTartig, "dd/MM/yyyy hh:mm tt") Then
+                                    If Not _genFn.ConvertToDate(CType(rptBooking.Items(i).FindControl("txtItemSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Value.Trim, schEndTime, "dd/MM/yyyy hh:mm tt") Then
                                         Throw New Exception("Invalid Schedule End Time")
                                     End If
 
                                     ' Times are rewritten with the invariant culture so the AM/PM
                                     ' marker matches the "dd/MM/yyyy hh:mm tt" pattern that AddRow
                                     ' parses, whatever the server culture is.
-                                    CType(.FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Value = SchethTartig.ToString("dd/MM/yyyy hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
-                                    CType(.FindControl("txtSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Value = SchethEndTartig.ToString("dd/MM/yyyy hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
+                                    CType(.FindControl("txtShFrmTime"), System.Web.UI.HtmlControls.HtmlInputText).Value = schStartTime.ToString("dd/MM/yyyy hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
+                                    CType(.FindControl("txtSchedEndTime"), System.Web.UI.HtmlControls.HtmlInputText).Value = schEndTime.ToString("dd/MM/yyyy hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
 
                                     CType(.FindControl("txtICDCode"), System.Web.UI.HtmlControls.HtmlInputText).Value = CType(rptBooking.Items(i).FindControl("txtItemICDCode"), System.Web.UI.HtmlControls.HtmlInputText).Value
                                     CType(.FindControl("hidICD"), System.Web.UI.HtmlControls.HtmlInputHidden).Value = CType(rptBooking.Items(i).FindControl("hidItemICD"), System.Web.UI.HtmlControls.HtmlInputHidden).Value

@@ -88,15 +88,15 @@ Partial Class Theatre_TheatreBookingBegning
             'get line of booking details
             'EquipmentAssignmentsByTb_Slno
             Dim strSrCode As String = CType(e.Item.FindControl("hidItemSurCode"), HtmlControls.HtmlInputHidden).Value
-            Dim itemSlNo As String = CType(e.Item.FindControl("HidSrslno"), HtmlControls.HtmlInputHidden).Value
-            Dim iTbSlNo As String = CType(e.Item.FindControl("hidHeadTbslno"), HtmlControls.HtmlInputHidden).Value
+            Dim srSlno As String = CType(e.Item.FindControl("HidSrslno"), HtmlControls.HtmlInputHidden).Value
+            Dim tbSlno As String = CType(e.Item.FindControl("hidHeadTbslno"), HtmlControls.HtmlInputHidden).Value
             Dim rptEquipment As Repeater
             rptEquipment = CType(e.Item.FindControl("rptEquipment"), Repeater)
             If Not IsNothing(rptEquipment) Then
                 Dim objTheaterBLL As TheaterBLL = New TheaterBLL()
                 ' Equipment is looked up by the header slot number and the hospital code held in
                 ' session. An empty result leaves the repeater unbound.
-                Dim dtEquipment As DataTable = objTheaterBLL.GetEquipmentAssignmentsByTb_Slno(Session("HoCode"), iTbSlNo)
+                Dim dtEquipment As DataTable = objTheaterBLL.GetEquipmentAssignmentsByTb_Slno(Session("HoCode"), tbSlno)
                 If dtEquipment.Rows.Count > 0 Then
                     rptEquipment.DataSource = dtEquipment
                     rptEquipment.DataBind()
@@ -123,7 +123,7 @@ Partial Class Theatre_TheatreBookingBegning
                     dtDignosis = Session("EnteredData")
                 Else
                     Dim srBLL As Cylaza.Sysatro.CAS.Domain.SurgeryRequestBLL = New Cylaza.Sysatro.CAS.Domain.SurgeryRequestBLL
-                    Dim dtDiagnosisDatavalue As DataTable = srBLL.GetSurgeryDiagnosis(itemSlNo, strSrCode)
+                    Dim dtDiagnosisDatavalue As DataTable = srBLL.GetSurgeryDiagnosis(srSlno, strSrCode)
                     Dim drNewRowdv As DataRow
                     Dim drDiagnosisDatavalues As DataRow
                     If dtDiagnosisDatavalue.Rows.Count > 0 Then
@@ -142,7 +142,7 @@ Partial Class Theatre_TheatreBookingBegning
                     Else
                         'Get Diagnosis By Tb_slno
                         Dim objTheaterBLL As TheaterBLL = New TheaterBLL()
-                        dtDiagnosisDatavalue = objTheaterBLL.GetDiagnosisByTbSlno(iTbSlNo)
+                        dtDiagnosisDatavalue = objTheaterBLL.GetDiagnosisByTbSlno(tbSlno)
                         If dtDiagnosisDatavalue.Rows.Count > 0 Then
                             For Each drDiagnosisDatavalues In dtDiagnosisDatavalue.Rows
                                 drNewRowdv = dtDignosis.NewRow()
@@ -183,13 +183,13 @@ Partial Class Theatre_TheatreBookingBegning
                 rptDiagnosis.DataSource = dtDignosis
                 rptDiagnosis.DataBind()
                 With rptDiagnosis
-                    Dim DiagLevel As Integer
+                    Dim diagIndex As Integer
                     ' Rows are matched to repeater items by index, which relies on both following
                     ' the same order. Each level and type value must exist in its dropdown, or
                     ' setting SelectedValue throws.
-                    For DiagLevel = 0 To rptDiagnosis.Items.Count - 1
-                        CType(.Items(DiagLevel).FindControl("cmbDiagLevel"), DropDownList).SelectedValue = dtDignosis.Rows(DiagLevel)("DiagnosisLevel")
-                        CType(.Items(DiagLevel).FindControl("cmbDiagType"), DropDownList).SelectedValue = dtDignosis.Rows(DiagLevel)("DiagnosisType")
+                    For diagIndex = 0 To rptDiagnosis.Items.Count - 1
+                        CType(.Items(diagIndex).FindControl("cmbDiagLevel"), DropDownList).SelectedValue = dtDignosis.Rows(diagIndex)("DiagnosisLevel")
+                        CType(.Items(diagIndex).FindControl("cmbDiagType"), DropDownList).SelectedValue = dtDignosis.Rows(diagIndex)("DiagnosisType")
                     Next
                 End With
             End If

@@ -27,21 +27,21 @@ Partial Public Class Theatre_TheatreBookingBegning
                     ' Duration is copied before the times are checked. An unparsable time
                     ' therefore leaves the entry row partly overwritten.
                     CType(rptitem.FindControl("txtDuration"), HtmlInputText).Value = CType(rptBooking.Items(c).FindControl("txtItemDuration"), HtmlInputText).Value
-                    Dim ConvSTST As Date
-                    Dim ConvST As Date
+                    Dim endTime As Date
+                    Dim startTime As Date
                     ' Both times must match "dd/MM/yyyy hh:mm tt", for example "05/03/2024 02:30
                     ' PM". A failure throws and lands in the Catch below, which shows the
                     ' generic error.
-                    If _genFn.ConvertToDate(CType(rptBooking.Items(c).FindControl("txtItemScheTime"), HtmlInputText).Value.Trim, ConvST, "dd/MM/yyyy hh:mm tt") = False Then
+                    If _genFn.ConvertToDate(CType(rptBooking.Items(c).FindControl("txtItemScheTime"), HtmlInputText).Value.Trim, startTime, "dd/MM/yyyy hh:mm tt") = False Then
                         Throw New System.Exception("Invalid Schedule From Time")
                     End If
-                    If _genFn.ConvertToDate(CType(rptBooking.Items(c).FindControl("txtItemSchedEndTime"), HtmlInputText).Value.Trim, ConvSTST, "dd/MM/yyyy hh:mm tt") = False Then
+                    If _genFn.ConvertToDate(CType(rptBooking.Items(c).FindControl("txtItemSchedEndTime"), HtmlInputText).Value.Trim, endTime, "dd/MM/yyyy hh:mm tt") = False Then
                         Throw New System.Exception("Invalid Schedule End Time")
                     End If
                     ' Invariant culture keeps the AM/PM marker and separators fixed whatever the
                     ' thread culture is, so the text keeps the pattern used for parsing.
-                    CType(rptitem.FindControl("txtShFrmTime"), HtmlInputText).Value = ConvST.ToString("dd/MM/yyyy hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
-                    CType(rptitem.FindControl("txtSchedEndTime"), HtmlInputText).Value = ConvSTST.ToString("dd/MM/yyyy hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
+                    CType(rptitem.FindControl("txtShFrmTime"), HtmlInputText).Value = startTime.ToString("dd/MM/yyyy hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
+                    CType(rptitem.FindControl("txtSchedEndTime"), HtmlInputText).Value = endTime.ToString("dd/MM/yyyy hh:mm tt", System.Globalization.CultureInfo.InvariantCulture)
                     CType(rptitem.FindControl("txtICDCode"), HtmlInputText).Value = CType(rptBooking.Items(c).FindControl("txtItemICDCode"), HtmlInputText).Value
                     CType(rptitem.FindControl("hidICD"), HtmlInputHidden).Value = CType(rptBooking.Items(c).FindControl("hidItemICD"), HtmlInputHidden).Value
                     CType(rptitem.FindControl("txtDiagnosis"), HtmlInputText).Value = CType(rptBooking.Items(c).FindControl("txtItemDiagnosis"), HtmlInputText).Value

@@ -205,11 +205,11 @@ Partial Public Class Theatre_TheatreBookingBegning
         Dim dr As DataRow
         Dim dtTempDt As New DataTable
         Dim i As Integer
-        Dim c, s As String
+        Dim sItemSlno, sSaved As String
         Dim j As Integer
         Dim k As Integer
         Dim ItemdtTempDt As DataTable
-        Dim itm As Repeater
+        Dim rptItemEquip As Repeater
         Dim rptEquip As Repeater
         Dim rwEq As DataRow
         Dim dtStartTime, dtEndTime As Date
@@ -274,9 +274,9 @@ Partial Public Class Theatre_TheatreBookingBegning
                     With Me.rptBooking
                         dtTempDt.Clear()
                         For i = 0 To Me.rptBooking.Items.Count - 1
-                            s = CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
-                            c = CType(.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value
-                            If e.CommandArgument <> c Or s = 1 Then
+                            sSaved = CType(.Items(i).FindControl("hidSaved"), HtmlInputHidden).Value
+                            sItemSlno = CType(.Items(i).FindControl("hidItemSlno"), HtmlInputHidden).Value
+                            If e.CommandArgument <> sItemSlno Or sSaved = 1 Then
                                 dr = dtTempDt.NewRow
                                 dr("SurgCode") = CType(.Items(i).FindControl("hidItemSurCode"), HtmlInputHidden).Value
                                 dr("SugeryName") = CType(.Items(i).FindControl("txtItemSurgery"), HtmlInputText).Value
@@ -354,12 +354,12 @@ Partial Public Class Theatre_TheatreBookingBegning
                     With Me.rptBooking
                         dtTempDt.Clear()
                         For j = 0 To Me.rptBooking.Items.Count - 1
-                            c = CType(.Items(j).FindControl("hidItemSlno"), HtmlInputHidden).Value
+                            sItemSlno = CType(.Items(j).FindControl("hidItemSlno"), HtmlInputHidden).Value
 
                             ' Only the item whose hidItemSlno matches the command argument is
                             ' copied into the header form. If none matches, the header is left as
                             ' it was apart from imgAdd, hdnMode and hidSlno.
-                            If e.CommandArgument = c Then
+                            If e.CommandArgument = sItemSlno Then
                                 DirectCast(Me.rptBooking.Controls(0).Controls(0).FindControl("hidHeadSurCode"), HtmlInputHidden).Value = CType(.Items(j).FindControl("hidItemSurCode"), HtmlInputHidden).Value
 
                                 DirectCast(Me.rptBooking.Controls(0).Controls(0).FindControl("txtHeadSurgery"), HtmlInputText).Value = CType(.Items(j).FindControl("txtItemSurgery"), HtmlInputText).Value
@@ -431,7 +431,7 @@ Partial Public Class Theatre_TheatreBookingBegning
 
                                 rptEquip = DirectCast(Me.rptBooking.Controls(0).Controls(0).FindControl("rptEquipmentHead"), Repeater)
 
-                                itm = DirectCast(Me.rptBooking.Items(j).FindControl("rptEquipment"), Repeater)
+                                rptItemEquip = DirectCast(Me.rptBooking.Items(j).FindControl("rptEquipment"), Repeater)
                                 ' The item's equipment is copied from its nested repeater into the
                                 ' header's, and each row is tagged with the edited item's
                                 ' hidItemSlno. An item with no equipment binds an empty list,
@@ -441,10 +441,10 @@ Partial Public Class Theatre_TheatreBookingBegning
                                 ItemdtTempDt.Columns.Add("EQ_CODE")
                                 ItemdtTempDt.Columns.Add("ItemSlno")
 
-                                For k = 0 To itm.Items.Count - 1
+                                For k = 0 To rptItemEquip.Items.Count - 1
                                     rwEq = ItemdtTempDt.NewRow
-                                    rwEq("EQ_NAME") = CType(itm.Items(k).FindControl("hdnEquipmentName"), HtmlInputHidden).Value
-                                    rwEq("EQ_CODE") = CType(itm.Items(k).FindControl("hdnEquipmentCode"), HtmlInputHidden).Value
+                                    rwEq("EQ_NAME") = CType(rptItemEquip.Items(k).FindControl("hdnEquipmentName"), HtmlInputHidden).Value
+                                    rwEq("EQ_CODE") = CType(rptItemEquip.Items(k).FindControl("hdnEquipmentCode"), HtmlInputHidden).Value
                                     rwEq("ItemSlno") = CType(Me.rptBooking.Items(j).FindControl("hidItemSlno"), HtmlInputHidden).Value
                                     ItemdtTempDt.Rows.Add(rwEq)
                                 Next

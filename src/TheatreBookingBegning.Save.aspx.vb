@@ -182,7 +182,7 @@ Partial Class Theatre_TheatreBookingBegning
                     Exit Sub
 
                 End If
-                Dim dtls As Repeater
+                Dim rptDiagnosis As Repeater
                 Dim dtlobj As New TheaterBookDTO
                 Dim _SurgerydiagList As New List(Of SurgeryDignosisDTO)
                 With dtlobj
@@ -261,18 +261,18 @@ Partial Class Theatre_TheatreBookingBegning
                     ' stored on the DTO.
                     .MajorComplications = TryCast(rptItem.FindControl("txtItemComplications"), HtmlTextArea).Value.Replace("'", "''")
                     .OtherDiagnosis = TryCast(rptItem.FindControl("txtItemOtherDiagnosis"), HtmlTextArea).Value.Replace("'", "''")
-                    dtls = TryCast(rptItem.FindControl("RptDiagnosis"), Repeater)
+                    rptDiagnosis = TryCast(rptItem.FindControl("RptDiagnosis"), Repeater)
                     Dim i As Integer
-                    For i = 0 To dtls.Items.Count - 1
+                    For i = 0 To rptDiagnosis.Items.Count - 1
                         Dim _dtlsdiag As New SurgeryDignosisDTO
-                        _dtlsdiag.ICCode = CType(dtls.Items(i).FindControl("hidDiagCode"), HtmlInputHidden).Value.Trim
-                        _dtlsdiag.ICCVersion = CType(dtls.Items(i).FindControl("hidDiagVersion"), HtmlInputHidden).Value.Trim
+                        _dtlsdiag.ICCode = CType(rptDiagnosis.Items(i).FindControl("hidDiagCode"), HtmlInputHidden).Value.Trim
+                        _dtlsdiag.ICCVersion = CType(rptDiagnosis.Items(i).FindControl("hidDiagVersion"), HtmlInputHidden).Value.Trim
                         _dtlsdiag.MultiHospitalCode = Session("HoCode")
                         _dtlsdiag.Ptno = txtPatid.Value
                         ' CType to Integer throws if the selected value is not numeric. The outer
                         ' Catch handles it.
-                        _dtlsdiag.SdnPrimary = CType(CType(dtls.Items(i).FindControl("cmbDiagLevel"), DropDownList).SelectedValue, Integer)
-                        _dtlsdiag.SdnReport = CType(CType(dtls.Items(i).FindControl("cmbDiagType"), DropDownList).SelectedValue, Integer)
+                        _dtlsdiag.SdnPrimary = CType(CType(rptDiagnosis.Items(i).FindControl("cmbDiagLevel"), DropDownList).SelectedValue, Integer)
+                        _dtlsdiag.SdnReport = CType(CType(rptDiagnosis.Items(i).FindControl("cmbDiagType"), DropDownList).SelectedValue, Integer)
                         _dtlsdiag.SrCode = TryCast(rptItem.FindControl("hidItemSurCode"), HtmlInputHidden).Value.Trim
                         _dtlsdiag.SrSlno = .SR_SLNO
                         _dtlsdiag.UserCode = Session("UserCode")

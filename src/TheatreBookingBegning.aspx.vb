@@ -304,15 +304,15 @@ Partial Class Theatre_TheatreBookingBegning
                                         If PType = "I" Then
                                             DivIpNo.InnerText = _dt.Rows(0).Item("IP_NO")
 
-                                            Dim _dt_1 As New DataTable
+                                            Dim _dtBedRoom As New DataTable
                                             If _dt.Rows(0).Item("IP_NO").Trim.Length > 0 Then
                                                 If (Len(PType) > 0) Then
                                                     If (PType = "I") Then
-                                                        _dt_1 = _objTheaterBLL.GetBedAndRoomDetails(_dt.Rows(0).Item("IP_NO"))
+                                                        _dtBedRoom = _objTheaterBLL.GetBedAndRoomDetails(_dt.Rows(0).Item("IP_NO"))
 
-                                                        If _dt_1.Rows.Count > 0 Then
-                                                            DivBed.InnerText = _dt_1.Rows(0).Item("BDC_NO")
-                                                            DivRoomtype.InnerText = _dt_1.Rows(0).Item("RTC_DESC")
+                                                        If _dtBedRoom.Rows.Count > 0 Then
+                                                            DivBed.InnerText = _dtBedRoom.Rows(0).Item("BDC_NO")
+                                                            DivRoomtype.InnerText = _dtBedRoom.Rows(0).Item("RTC_DESC")
                                                         End If
                                                     End If
                                                 End If
