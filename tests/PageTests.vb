@@ -42,7 +42,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J1_OpensForAPendingRequestWithOneSurgery()
+    Public Sub OpensForAPendingRequestWithOneSurgery()
         Dim page As Browser = New Browser().Open("Frmpage=PendSurReq&SrSlno=SR001&UniSrSlno=RQ001&thtr=TH1&tbl=OT1")
         Assert.Equal("John Mathew", page.Text("divPtName"))
         Assert.Equal("45Y, 3M, 12D/M", page.Text("DivAgeGender"))
@@ -72,7 +72,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J2_ListsARequestsTwoSurgeriesInThePicker()
+    Public Sub ListsARequestsTwoSurgeriesInThePicker()
         Dim page As Browser = New Browser().Open("Frmpage=PendSurReq&SrSlno=SR002&UniSrSlno=RQ002&time=" & Uri.EscapeDataString(At(2, 9)))
         Assert.Contains("SetDialog();", page.Html)
         Dim picker As String = page.Html.Substring(page.Html.IndexOf("id=""DivListSurgeryDetails"""))
@@ -84,7 +84,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J3_OpensForDirectBooking()
+    Public Sub OpensForDirectBooking()
         Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0001&DoCode=D01")
         Assert.Equal("John Mathew", page.Text("divPtName"))
         Assert.Equal("Dr . Asha Menon", page.Text("DivDoctor"))
@@ -102,7 +102,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J4_OpensAnExistingBooking()
+    Public Sub OpensAnExistingBooking()
         Dim page As Browser = New Browser().Open("Tbslno=1&Pt_No=P0001")
         Assert.Equal("John Mathew", page.Text("divPtName"))
         Assert.Equal("Asha Menon", page.Text("DivDoctor"))
@@ -128,7 +128,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J5_SearchesAPatient()
+    Public Sub SearchesAPatient()
         Dim page As Browser = New Browser().Open("Frmpage=Direct")
         page.Click("btnSearch", New Dictionary(Of String, String) From {{"txtPatid", " p0003 "}})
         Assert.Equal("P0003", page.Value("txtPatid"))
@@ -141,7 +141,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J6_AddsARowAndWarnsOnABadEntry()
+    Public Sub AddsARowAndWarnsOnABadEntry()
         Const Direct As String = "Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3"
         Dim page As Browser = New Browser().Open(Direct).Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(5, 9), At(5, 10)))
         Assert.Equal("Hernia Repair", page.Value("rptBooking_ctl01_txtItemSurgery_0"))
@@ -170,7 +170,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J7_EditsARowInPlace()
+    Public Sub EditsARowInPlace()
         Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
         page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(11, 9), At(11, 10)))
         page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "1", At(11, 13), At(11, 14), primary:=False))
@@ -196,7 +196,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J8_DeletesARowAndSaveCancelsASavedOne()
+    Public Sub DeletesARowAndSaveCancelsASavedOne()
         Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
         page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1", At(9, 9), At(9, 10)))
         page.Click(Entry("imgAdd"), Surgery("S01", "Appendectomy", "1", At(9, 11), At(9, 12), primary:=False))
@@ -224,7 +224,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J9_PicksFromThePendingList()
+    Public Sub PicksFromThePendingList()
         Dim page As Browser = New Browser().Open("Frmpage=PendSurReq&SrSlno=SR002&UniSrSlno=RQ002&thtr=TH2&tbl=OT3&time=" & Uri.EscapeDataString(At(2, 9)))
         page.Click("btnOk")
         Assert.Equal("Cholecystectomy", page.Value("rptBooking_ctl01_txtItemSurgery_0"))
@@ -242,7 +242,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J10_AddsEquipmentToTheEntryAndSavesItWithTheRow()
+    Public Sub AddsEquipmentToTheEntryAndSavesItWithTheRow()
         Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
         For Each equipment In {"EQ2|C-Arm", "EQ2|C-Arm", "EQ3|Diathermy"}
             page.Click(Entry("btnaddEquipment"), New Dictionary(Of String, String) From {{Entry("hdnEQCODE"), equipment.Split("|"c)(0)}, {Entry("txtEquipment"), equipment.Split("|"c)(1)}})
@@ -262,7 +262,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J11_CopiesThePrimarySurgeryIntoTheEntry()
+    Public Sub CopiesThePrimarySurgeryIntoTheEntry()
         Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0003&DoCode=D03&thtr=TH2&tbl=OT3")
         page.Click(Entry("imgAdd"), Surgery("S03", "Hernia Repair", "1.5", At(12, 9), At(12, 10.5)))
         page.Click("btnCopyNew", New Dictionary(Of String, String) From {{Entry("txtDuration"), ""}, {Entry("txtShFrmTime"), ""}, {Entry("hidAnsType"), ""}})
@@ -274,7 +274,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J12_SavesTheBookingAndWarnsWhatIsMissing()
+    Public Sub SavesTheBookingAndWarnsWhatIsMissing()
         Assert.Contains(Warning("Please enter a valid patient ID"), New Browser().Open("Frmpage=Direct").Click("btnSave").Html)
         Assert.Contains(Warning("Please select any theatre"), New Browser().Open("Frmpage=Direct&Pt_No=P0001&DoCode=D03").Click("btnSave").Html)
         Dim page As Browser = New Browser().Open("Frmpage=Direct&Pt_No=P0002&DoCode=D03&thtr=TH2&tbl=OT3")
@@ -296,7 +296,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J13_ShowsAndSavesTheDiagnoses()
+    Public Sub ShowsAndSavesTheDiagnoses()
         Dim page As Browser = New Browser().Open("Frmpage=PendSurReq&SrSlno=SR006&UniSrSlno=RQ005&thtr=TH1&tbl=OT1&time=" & Uri.EscapeDataString(At(10, 8)))
         page.Click("btnOk")
         Assert.Equal("K80.2", page.Value("rptBooking_ctl01_RptDiagnosis_0_ctl01_hidDiagCode_0"))
@@ -313,7 +313,7 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub J14_FillsTheEntrysCodesFromTypedLookUps()
+    Public Sub FillsTheEntrysCodesFromTypedLookUps()
         Using chrome As New Chrome()
             chrome.Open(Site.Url("Frmpage=Direct&Pt_No=P0003&DoCode=D01&thtr=TH1&tbl=OT2"))
             ' A surgery name typed but not chosen has no code.
