@@ -208,7 +208,7 @@ Partial Public Class Theatre_TheatreBookingBegning
         Dim sItemSlno, sSaved As String
         Dim j As Integer
         Dim k As Integer
-        Dim ItemdtTempDt As DataTable
+        Dim dtItemEquip As DataTable
         Dim rptItemEquip As Repeater
         Dim rptEquip As Repeater
         Dim rwEq As DataRow
@@ -436,19 +436,19 @@ Partial Public Class Theatre_TheatreBookingBegning
                                 ' header's, and each row is tagged with the edited item's
                                 ' hidItemSlno. An item with no equipment binds an empty list,
                                 ' which clears the header's list.
-                                ItemdtTempDt = New DataTable
-                                ItemdtTempDt.Columns.Add("EQ_NAME")
-                                ItemdtTempDt.Columns.Add("EQ_CODE")
-                                ItemdtTempDt.Columns.Add("ItemSlno")
+                                dtItemEquip = New DataTable
+                                dtItemEquip.Columns.Add("EQ_NAME")
+                                dtItemEquip.Columns.Add("EQ_CODE")
+                                dtItemEquip.Columns.Add("ItemSlno")
 
                                 For k = 0 To rptItemEquip.Items.Count - 1
-                                    rwEq = ItemdtTempDt.NewRow
+                                    rwEq = dtItemEquip.NewRow
                                     rwEq("EQ_NAME") = CType(rptItemEquip.Items(k).FindControl("hdnEquipmentName"), HtmlInputHidden).Value
                                     rwEq("EQ_CODE") = CType(rptItemEquip.Items(k).FindControl("hdnEquipmentCode"), HtmlInputHidden).Value
                                     rwEq("ItemSlno") = CType(Me.rptBooking.Items(j).FindControl("hidItemSlno"), HtmlInputHidden).Value
-                                    ItemdtTempDt.Rows.Add(rwEq)
+                                    dtItemEquip.Rows.Add(rwEq)
                                 Next
-                                rptEquip.DataSource = ItemdtTempDt
+                                rptEquip.DataSource = dtItemEquip
                                 rptEquip.DataBind()
 
                             End If

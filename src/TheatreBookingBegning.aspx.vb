@@ -12,8 +12,6 @@ Partial Class Theatre_TheatreBookingBegning
     Inherits System.Web.UI.Page
     'page load
 
-    ''//declarartion
-
     Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         _genFn.CheckSession()
         If Not Page.IsPostBack Then
